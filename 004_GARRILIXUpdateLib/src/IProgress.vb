@@ -1,0 +1,3 @@
+Public Interface IProgress
+    Sub ReportProgress(percent As Int32, message As String)
+End Interface

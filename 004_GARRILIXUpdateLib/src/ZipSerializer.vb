@@ -1,0 +1,20 @@
+Imports System.IO
+Imports System.IO.Compression
+
+Public Class ZipSerializer
+
+    Public Shared Sub ZipAndCopyFile(sourceFile As String, targetFile As String)
+        Try
+            Dim originalFileStream = File.OpenRead(sourceFile)
+            Dim zipFileStream = File.OpenWrite(targetFile)
+            Using zipStream = New GZipStream(zipFileStream, CompressionMode.Compress, True)
+                originalFileStream.CopyTo(zipStream)
+                zipStream.Close()
+            End Using
+            originalFileStream.Close()
+            zipFileStream.Close()
+        Catch ex As Exception
+            Throw
+        End Try
+    End Sub
+End Class
