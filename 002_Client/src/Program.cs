@@ -67,7 +67,7 @@ namespace Client
         protected override bool OnInitialize(System.Collections.ObjectModel.ReadOnlyCollection<string> commandLineArgs)
         {
             // The "Global\\" prefix makes the name visible across all user sessions.
-            _pInfo = new ProcessInfo("Global\\MaißFormularClientBau", ProcessInfoMode.FormularBauClient);
+            _pInfo = new ProcessInfo("Global\\MaißFormularClientBau", ProcessInfoMode.Client);
             if (_pInfo.TryLaunchClient())
             {
                 return base.OnInitialize(commandLineArgs);
