@@ -11,12 +11,12 @@ Class LoggerFile
 
         ' Precedence is the module's File_Level, then the file logger's level, then the global
         ' level. NotSet means the next one in line is used.
-        If Config.Modules.Item(parent.ModulNameShort) IsNot Nothing AndAlso Config.Modules.Item(parent.ModulNameShort).File_Level <> eLevel.NotSet Then
-            _level = Config.Modules.Item(parent.ModulNameShort).File_Level
-        ElseIf Config.Loggers.File.Level <> eLevel.NotSet Then
-            _level = Config.Loggers.File.Level
+        If Logger.Config.Modules.Item(parent.ModulNameShort) IsNot Nothing AndAlso Logger.Config.Modules.Item(parent.ModulNameShort).File_Level <> eLevel.NotSet Then
+            _level = Logger.Config.Modules.Item(parent.ModulNameShort).File_Level
+        ElseIf Logger.Config.Loggers.File.Level <> eLevel.NotSet Then
+            _level = Logger.Config.Loggers.File.Level
         Else
-            _level = Config.Level
+            _level = Logger.Config.Level
         End If
 
     End Sub
@@ -28,7 +28,7 @@ Class LoggerFile
         ' A disabled file logger or any configuration exception gives Nothing, which callers
         ' must handle.
         Try
-            If Config.Loggers.File.Enabled = False Then
+            If Logger.Config.Loggers.File.Enabled = False Then
                 Return Nothing
             Else
                 Return New LoggerFile(parent)

@@ -39,26 +39,26 @@ Class LoggerWorkerDB
         _synclockQueue = New Object
         _synclockDBAccess = New Object
         _itemsForDB = New Queue(Of LogItem)
-        _dbConn = Config.Loggers.DB.Connect
+        _dbConn = Logger.Config.Loggers.DB.Connect
         ' The configured value is first looked up as the name of a connectionStrings entry. If
         ' no entry has that name, the value itself is used as the connection string.
-        If Configuration.ConfigurationManager.ConnectionStrings.Item(Config.Loggers.DB.Connect) Is Nothing Then
-            _dbConn = Config.Loggers.DB.Connect
+        If Configuration.ConfigurationManager.ConnectionStrings.Item(Logger.Config.Loggers.DB.Connect) Is Nothing Then
+            _dbConn = Logger.Config.Loggers.DB.Connect
         Else
-            _dbConn = Configuration.ConfigurationManager.ConnectionStrings.Item(Config.Loggers.DB.Connect).ConnectionString
+            _dbConn = Configuration.ConfigurationManager.ConnectionStrings.Item(Logger.Config.Loggers.DB.Connect).ConnectionString
         End If
 
         ' With no connection string, CheckDB is not run and the task intervals are not set
         ' here.
         If Not String.IsNullOrEmpty(_dbConn) Then
-            _keepDays = Config.Loggers.DB.EntriesKeepDays
+            _keepDays = Logger.Config.Loggers.DB.EntriesKeepDays
             ' Zero or negative values fall back to keeping 90 days.
             If _keepDays < 1 Then _keepDays = 90
 
             ' These lengths match the column sizes in CreateDBStructure: 90 for Computer, User
             ' and Application, and 15 for Version and Modul.
             _computer = Substring2(Environment.MachineName, 90)
-            _appname = Substring2(AppName, 90)
+            _appname = Substring2(Logger.AppName, 90)
             _user = Substring2(Environment.UserName, 90)
             Try
                 ' Any failure while reading the exe's file version gives "k/A" instead of an

@@ -58,17 +58,17 @@ Class LoggerWorkerFile
 
         _lastLevelChange = Date.UtcNow
 
-        _directoryLog = GetLogDir(Config.Loggers.File.Dir)
+        _directoryLog = GetLogDir(Logger.Config.Loggers.File.Dir)
         _directoryArchiv = IO.Path.Combine(_directoryLog, "Archiv")
         If Not Directory.Exists(_directoryLog) Then Directory.CreateDirectory(_directoryLog)
         If Not Directory.Exists(_directoryArchiv) Then Directory.CreateDirectory(_directoryArchiv)
 
-        _autoLevelChangeTime = Config.Loggers.File.AutoLevelChangeTime
+        _autoLevelChangeTime = Logger.Config.Loggers.File.AutoLevelChangeTime
         ' FileSize is in KB, e.g. 1024 gives 1,048,576 bytes. MaxErrorlogSizeMB is in MB, e.g.
         ' 5 gives 5,242,880 bytes.
-        _fileSize = Config.Loggers.File.FileSize * 1024
-        _fileSizeError = Config.Loggers.File.MaxErrorlogSizeMB * 1024 * 1024
-        _fileKeepDays = Config.Loggers.File.FileKeepDays
+        _fileSize = Logger.Config.Loggers.File.FileSize * 1024
+        _fileSizeError = Logger.Config.Loggers.File.MaxErrorlogSizeMB * 1024 * 1024
+        _fileKeepDays = Logger.Config.Loggers.File.FileKeepDays
 
         _fileName = GetFilename()
         _pathLog = IO.Path.Combine(_directoryLog, _fileName & ".log")
@@ -77,7 +77,7 @@ Class LoggerWorkerFile
 
         ' The default is the larger of the global level and the file level. The automatic
         ' level change lowers _actualLevel from here, and an error resets it back here.
-        _defaultLevel = Math.Max(Config.Level, Config.Loggers.File.Level)
+        _defaultLevel = Math.Max(Logger.Config.Level, Logger.Config.Loggers.File.Level)
         _actualLevel = _defaultLevel
 
         ' Dump alle 10 sec
@@ -230,7 +230,7 @@ Class LoggerWorkerFile
         ' already at Warn.
         If _autoLevelChangeTime > 0 Then
             If _lastLevelChange.AddHours(_autoLevelChangeTime) < Date.UtcNow Then
-                If _actualLevel > eLevel.Warn Then
+                If _actualLevel > eLevel.Warning Then
                     _actualLevel -= 1
                     Dim li As New LogItem
                     li.Msg = "Auto Loglevel Change to " & _actualLevel.ToString
@@ -260,23 +260,23 @@ Class LoggerWorkerFile
     End Sub
 
     Private Function GetLogDir(ByVal p1 As String) As String
-        Dim s As String = Config.Loggers.File.Dir
+        Dim s As String = Logger.Config.Loggers.File.Dir
         ' An empty value or "." becomes "Log". A relative path is taken under AppDir, while
         ' Path.Combine keeps an absolute one as it is.
         If String.IsNullOrEmpty(s) OrElse s = "." Then s = "Log"
         ' man hätte gerne einen Variablen %AppName% - hier für den Notnagel daß die
         ' Environment Variable in Leben gerufen wird.
-        Environment.SetEnvironmentVariable("AppName", AppName)
+        Environment.SetEnvironmentVariable("AppName", Logger.AppName)
         s = Environment.ExpandEnvironmentVariables(s)
-        Return IO.Path.Combine(AppDir, s)
+        Return IO.Path.Combine(Logger.AppDir, s)
     End Function
 
     Private Shared Function GetFilename() As String
-        Dim fn As String = Config.Loggers.File.Filename
+        Dim fn As String = Logger.Config.Loggers.File.Filename
         ' In VB, Nothing also equals String.Empty here, so a missing filename falls back to
         ' AppName as well.
         If fn = String.Empty Then
-            Return AppName
+            Return Logger.AppName
         Else
             Return Environment.ExpandEnvironmentVariables(fn)
         End If

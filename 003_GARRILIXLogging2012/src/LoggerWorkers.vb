@@ -67,7 +67,7 @@ Friend Class LoggerWorkerMail
     Protected Friend Overrides Sub OnNewEntry(item As LogItem)
         'errorFile immer update
         Try
-            If item.Level <= eLevel.Warn Then
+            If item.Level <= eLevel.Warning Then
                 SyncLock _synclock
                     If _dictErrors.ContainsKey(item.ModulLog.ModulNameShort) Then
                         _dictErrors(item.ModulLog.ModulNameShort) = item
