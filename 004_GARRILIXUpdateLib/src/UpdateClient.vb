@@ -77,7 +77,7 @@ Public Class UpdateClient
             ReportProgress(99, "Abschluss...")
             Return changedFiles
         Catch ex As Exception
-            Logger.Message(ex, Logging2012.eLevel.errors)
+            Logger.Message(ex, Logging2012.eLevel.Error)
             Return -1
         Finally
             Logging2012.Logger.FunctionExit()
@@ -91,7 +91,7 @@ Public Class UpdateClient
                 If File.Exists(configFileName) Then File.Delete(configFileName)
                 DownloadFileViaHTTP(_pathDownloadRoot, ".", "Config.txt")
             Catch ex As Exception
-                Logger.Message("Konfigurationsdatei {0} nicht gefunden", Logging2012.eLevel.trace, "Config.txt")
+                Logger.Message("Konfigurationsdatei {0} nicht gefunden", Logging2012.eLevel.Verbose, "Config.txt")
             End Try
         Catch ex As Exception
             Logger.Message("Config-File konnte nicht geladen werden", Logging2012.eLevel.info)
@@ -150,9 +150,9 @@ Public Class UpdateClient
                     datenstrom.Dispose()
                 End Using
             End Using
-            Logger.Message(String.Format("  Download {0} beendet", fullFileName), Logging2012.eLevel.trace)
+            Logger.Message(String.Format("  Download {0} beendet", fullFileName), Logging2012.eLevel.Verbose)
         Catch ex As Exception
-            Logger.Message(ex, Logging2012.eLevel.errors)
+            Logger.Message(ex, Logging2012.eLevel.Error)
             Throw
         End Try
     End Sub
@@ -171,7 +171,7 @@ Public Class UpdateClient
             If Not tmpPath.EndsWith("/") Then tmpPath &= "/"
             Return tmpPath
         Catch ex As Exception
-            Logger.Message(ex, Logging2012.eLevel.errors)
+            Logger.Message(ex, Logging2012.eLevel.Error)
             Return Nothing
         End Try
     End Function
@@ -187,7 +187,7 @@ Public Class UpdateClient
             Dim countChanges = filesToDelete.Count() + filesToUpdate.Count()
 
             For Each fileToDelete In filesToDelete
-                Logger.Message("Deleting " & fileToDelete.FullName, Logging2012.eLevel.trace)
+                Logger.Message("Deleting " & fileToDelete.FullName, Logging2012.eLevel.Verbose)
                 changes += 1
                 ReportProgress(changes / countChanges * 80 + 10, String.Format("Entfernen von {0}", fileToDelete.FileName))
                 Dim fullDeleteFilename = EnsureInsideFolder(_pathDownloadFiles, _pathDownloadFiles & Path.DirectorySeparatorChar & fileToDelete.FullName)
@@ -205,7 +205,7 @@ Public Class UpdateClient
                 Dim uniqueFileKey = fileToUpdate.GetUniqueFileKey
                 Dim fullTargetFileName = EnsureInsideFolder(_pathDownloadFiles, _pathDownloadFiles & Path.DirectorySeparatorChar & fileToUpdate.FullName)
                 If updateClientList.FileListUnique.ContainsKey(uniqueFileKey) Then
-                    Logger.Message("Copying " & fileToUpdate.FullName, Logging2012.eLevel.trace)
+                    Logger.Message("Copying " & fileToUpdate.FullName, Logging2012.eLevel.Verbose)
                     If Not Directory.Exists(Path.GetDirectoryName(fullTargetFileName)) Then Directory.CreateDirectory(Path.GetDirectoryName(fullTargetFileName))
                     File.Copy(EnsureInsideFolder(_pathDownloadFiles, _pathDownloadFiles & Path.DirectorySeparatorChar & updateClientList.FileListUnique(uniqueFileKey)), fullTargetFileName)
                 Else
@@ -216,7 +216,7 @@ Public Class UpdateClient
             Next fileToUpdate
             Return changes
         Catch ex As Exception
-            Logger.Message(ex, Logging2012.eLevel.errors)
+            Logger.Message(ex, Logging2012.eLevel.Error)
             Return -1
         Finally
             Logger.FunctionExit("{0} files changed", changes)

@@ -40,7 +40,7 @@ Public Class UpdatePreparer
         _user = userName
         _pass = password
         _encrypt = encrypt
-        If Not _pathFrom.EndsWith("\") Then _pathFrom &= "\"
+        If Not _pathFrom.EndsWith(Path.DirectorySeparatorChar) Then _pathFrom &= Path.DirectorySeparatorChar
         CopyLogDir = True
     End Sub
 
@@ -70,7 +70,7 @@ Public Class UpdatePreparer
 
     Private Sub RecurseDir(dir As String)
         Dim di = New DirectoryInfo(dir)
-        If CopyLogDir OrElse Not di.FullName.ToLower.EndsWith("\log") Then
+        If CopyLogDir OrElse Not di.FullName.ToLower.EndsWith(Path.DirectorySeparatorChar & "log") Then
             ProcessDir(di)
             Dim sd() As DirectoryInfo = di.GetDirectories()
             For Each cdi As DirectoryInfo In sd
@@ -85,10 +85,11 @@ Public Class UpdatePreparer
         For Each f As FileInfo In fileArray
             If _encrypt Then f = EncryptFile(f)
             Dim uf = New UpdateFile
-            uf.FullName = f.FullName.Replace(_pathFrom, "")
+            Dim relName = f.FullName.Replace(_pathFrom, "")
+            uf.FullName = relName.Replace(Path.DirectorySeparatorChar, "\"c)
             uf.Hash = Helper.GetMd5Hash(f.FullName)
             _fileListLocal.Add(uf)
-            Dim fp = IO.Path.Combine(_pathTo, "Files", IO.Path.GetDirectoryName(uf.FullName))
+            Dim fp = IO.Path.Combine(_pathTo, "Files", IO.Path.GetDirectoryName(relName))
             If Not Directory.Exists(fp) Then Directory.CreateDirectory(fp)
 
             Dim toFullName = Path.Combine(fp, f.Name & ".gz")
