@@ -52,7 +52,7 @@ namespace Client.Forms
 
             ShowProgress(85, "Datenbank-Aktualisierung...");
             // Runs even after a failed update, importing whatever files are present locally.
-            db.ImportServerData(FileManager.GetGruppen(), FileManager.GetFormulare(), FileManager.GetFeldAliase(), FileManager.GetPakete(), FileManager.GetFormularPaket(), FileManager.GetFormularHistorie());
+            db.ImportServerData(FileManager.GetGruppen(), FileManager.GetFormulare(), FileManager.GetFeldAliase(), FileManager.GetPakete(), FileManager.GetFormularPaket(), FileManager.GetFormularHistorie(), FileManager.GetFelder());
 
             var lizenzData = db.GetLizenzData();
             var kundeId = lizenzData?.KundeId;

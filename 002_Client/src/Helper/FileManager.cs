@@ -78,6 +78,13 @@ namespace Client.Helper {
             return JsonConvert.DeserializeObject<IEnumerable<FormularHistorie>>(content);
         }
 
+        internal static IEnumerable<Feld>? GetFelder() {
+            var content = ReadContent("Feld.json");
+            if (content == null) return null;
+
+            return JsonConvert.DeserializeObject<IEnumerable<Feld>>(content);
+        }
+
         internal static void SaveProxySettings(Objects.NetworkConfig config, string filepath) {
             // The file is overwritten. Every failure is swallowed, so the caller cannot tell
             // whether it was written.

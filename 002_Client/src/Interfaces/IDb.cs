@@ -13,9 +13,9 @@ namespace Client.Interfaces
 	public interface IDb
 	{
 		// Personenmethoden
-		IEnumerable<string> GetFieldNamesForPerson(Person mode, ImportFormat format = ImportFormat.Default);
+		IEnumerable<string> GetFieldNamesForPerson(Helper.Person mode, ImportFormat format = ImportFormat.Default);
 
-		void SavePersonToDatabase(Person mode, System.Collections.Generic.IEnumerable<object> persons);
+		void SavePersonToDatabase(Helper.Person mode, System.Collections.Generic.IEnumerable<object> persons);
 
 		IEnumerable<Schulklasse> GetKlassen();
 
@@ -55,7 +55,8 @@ namespace Client.Interfaces
 			IEnumerable<FeldAlias> feldAliase,
 			IEnumerable<Paket> pakete,
 			IEnumerable<FormularPaket> formularpaket,
-			IEnumerable<FormularHistorie> formularhistorie);
+			IEnumerable<FormularHistorie> formularhistorie,
+			IEnumerable<Feld> felder = null);
 
 		// Auskunftsdienst
 		Landkreis GetLandkreis(string PLZ, string Ort);
@@ -154,10 +155,10 @@ namespace Client.Interfaces
 		IEnumerable<ZaehlerInfo> GetZaehlerInfo(
 			string mandantId,
 			string formularId,
-			DateTime? von,
-			DateTime? bis,
-			int? zaehlerMin,
-			int? zaehlerMax);
+			DateTime? von = null,
+			DateTime? bis = null,
+			int? zaehlerMin = null,
+			int? zaehlerMax = null);
 
 		// Datenbank-Optimierung
 		void OptimizeDatabase();
