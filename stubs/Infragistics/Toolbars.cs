@@ -26,8 +26,15 @@ namespace Infragistics.Win.UltraWinToolbars
 
         public AppearancesHolder AppearancesLarge { get; } = new AppearancesHolder();
         public AppearancesHolder AppearancesSmall { get; } = new AppearancesHolder();
-        public string Caption { get; set; }
+        private string _caption;
+
         public ToolDisplayStyle DisplayStyle { get; set; }
+
+        public string Caption
+        {
+            get => _caption;
+            set { _caption = value; Changed?.Invoke(this, EventArgs.Empty); }
+        }
 
         public bool Visible
         {

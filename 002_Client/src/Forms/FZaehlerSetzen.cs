@@ -2,6 +2,7 @@ using System;
 using System.Diagnostics.CodeAnalysis;
 using System.Windows.Forms;
 using Client.Interfaces;
+using Client.Objects;
 using Client.Extensions;
 
 namespace Client.Forms

@@ -64,7 +64,7 @@ namespace Client.Forms
 		{
 			// An unset option set counts as system proxy and standard credentials, which leaves
 			// the address, port and credential fields disabled.
-			NetworkConfig.Server server = (NetworkConfig.Server)Conversions.ToInteger(uoServer.Value ?? ((object)(int)NetworkConfig.Server.Proxy));
+			NetworkConfig.Server server = (NetworkConfig.Server)Conversions.ToInteger(uoServer.Value ?? ((object)(int)NetworkConfig.Server.System));
 			int num = Conversions.ToInteger(uoAuthentication.Value ?? ((object)(int)NetworkConfig.Authentication.Standard));
 			bool enabled = server == NetworkConfig.Server.Manual;
 			// 2 is the third credentials option. User and password are editable only with it, and

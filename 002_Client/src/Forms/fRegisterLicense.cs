@@ -1,6 +1,7 @@
 using Client.Extensions;
 using Client.Helper;
 using Client.Interfaces;
+using Client.Objects;
 using Normetor.FormularClient;
 using System;
 using System.Linq;
