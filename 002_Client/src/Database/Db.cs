@@ -62,7 +62,7 @@ namespace Client.Database
 
             using (var con = Open())
             {
-                var schema = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database", "Schema.sql"));
+                var schema = File.ReadAllText(Path.Combine(Path.GetDirectoryName(typeof(Db).Assembly.Location), "Database", "Schema.sql"));
                 con.Execute(schema);
                 ErgaenzeSpalten(con, "Mandant", typeof(Mandant));
                 ErgaenzeSpalten(con, "Schueler", typeof(Schueler));
