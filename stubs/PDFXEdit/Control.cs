@@ -1,0 +1,186 @@
+// Stand-in für das PDF-XChange Editor SDK (Namensraum AxPDFXEdit): das Steuerelement. Es zeigt die Felder des offenen
+// Formulars als einfache, rollbare Liste (Name und bearbeitbarer Wert, Kontrollkästchen für Kästchen und Optionsfelder);
+// Seiten werden nicht gerendert.
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using PDFXEdit;
+
+namespace AxPDFXEdit
+{
+    public class _IPXV_ControlEvents_OnEventEvent
+    {
+        public _IPXV_ControlEvents_OnEventEvent(int nEventID, IEvent pEvent, object pFrom)
+        {
+            this.nEventID = nEventID;
+            this.pEvent = pEvent;
+            this.pFrom = pFrom;
+        }
+        public int nEventID;
+        public IEvent pEvent;
+        public object pFrom;
+    }
+
+    public delegate void _IPXV_ControlEvents_OnEventEventHandler(object sender, _IPXV_ControlEvents_OnEventEvent e);
+
+    public class AxPXV_Control : UserControl, ISupportInitialize
+    {
+        private readonly Panel _liste = new Panel { Dock = DockStyle.Fill, AutoScroll = true, BackColor = SystemColors.Window };
+        private readonly List<Action> _anzeigen = new List<Action>();
+        private readonly HashSet<int> _events = new HashSet<int>();
+        private ViewDocument _doc;
+        private bool _anzeige;
+
+        public AxPXV_Control()
+        {
+            Controls.Add(_liste);
+        }
+
+        public event _IPXV_ControlEvents_OnEventEventHandler OnEvent;
+
+        public AxHost.State OcxState { get; set; }
+        public IPXV_Inst Inst { get; } = new PXV_InstClass();
+        public IPXV_Document Doc => _doc;
+        public PXC_PagesLayout PagesLayoutMode { get; set; }
+        public uint PagesCount => _doc?.Core.Count ?? 0;
+
+        /// <summary>Events werden angenommen; der Stand-in löst keine aus (kein Kontextmenü, kein Texteditor des SDK).</summary>
+        public void EnableEventListening2(int nEventID, bool bEnable)
+        {
+            if (bEnable) _events.Add(nEventID);
+            else _events.Remove(nEventID);
+        }
+
+        public void GoToFirstPage() => _liste.AutoScrollPosition = Point.Empty;
+
+        public void OpenDocFrom(object pSrc, ICab pOpenParams = null)
+        {
+            var stream = Operation.StreamOf(pSrc);
+            if (stream.CanSeek) stream.Position = 0;
+            var ms = new MemoryStream();
+            stream.CopyTo(ms);
+            _doc = new ViewDocument(this, new CoreDocument(ms.ToArray()));
+            FelderAnzeigen();
+        }
+
+        private void FelderAnzeigen()
+        {
+            _liste.SuspendLayout();
+            _liste.Controls.Clear();
+            _anzeigen.Clear();
+            int y = 8;
+            foreach (var feld in _doc.Core.Felder.GroupBy(f => f.FullName).Select(g => g.First()))
+            {
+                if (feld.Type == PXC_FormFieldType.FFT_Text)
+                {
+                    _liste.Controls.Add(new Label { Text = feld.FullName, Location = new Point(8, y + 3), Size = new Size(200, 20), AutoEllipsis = true });
+                    var box = new TextBox { Name = feld.FullName, Location = new Point(212, y), Width = 420, Tag = feld };
+                    box.Leave += (s, e) => Uebernehmen(box);
+                    _anzeigen.Add(() => box.Text = feld.GetValueText() ?? "");
+                    _liste.Controls.Add(box);
+                    y += 28;
+                }
+                else if (feld.IstKontrollkaestchen)
+                {
+                    _liste.Controls.Add(new Label { Text = feld.FullName, Location = new Point(8, y + 3), Size = new Size(200, 20), AutoEllipsis = true });
+                    int x = 212;
+                    for (uint i = 0; i < feld.WidgetsCount; i++)
+                    {
+                        var wi = i;
+                        var check = new CheckBox { Name = feld.FullName + "#" + wi, Text = feld.Widgets[(int)wi].OnValue, Location = new Point(x, y), AutoSize = true };
+                        check.CheckedChanged += (s, e) =>
+                        {
+                            if (_anzeige) return;
+                            feld.CheckWidget(wi, check.Checked);
+                            WerteAnzeigen();
+                        };
+                        _anzeigen.Add(() => check.Checked = feld.IsWidgetChecked(wi));
+                        _liste.Controls.Add(check);
+                        x += 110;
+                    }
+                    y += 28;
+                }
+            }
+            _liste.ResumeLayout();
+            WerteAnzeigen();
+        }
+
+        private static void Uebernehmen(TextBox box)
+        {
+            var feld = (FormField)box.Tag;
+            if (box.Text != (feld.GetValueText() ?? "")) feld.SetValueText(box.Text);
+        }
+
+        /// <summary>Zeigt die Werte des Modells in den Eingabefeldern.</summary>
+        internal void WerteAnzeigen()
+        {
+            _anzeige = true;
+            try
+            {
+                foreach (var a in _anzeigen) a();
+            }
+            finally
+            {
+                _anzeige = false;
+            }
+        }
+
+        /// <summary>Das Textfeld, in dem gerade geschrieben wird, als Texteditor; sonst null.</summary>
+        internal IPXV_TextEditor AktiverEditor()
+        {
+            var box = _liste.Controls.OfType<TextBox>().FirstOrDefault(b => b.Focused);
+            return box == null ? null : new TextEditor(box);
+        }
+
+        internal void Schliessen()
+        {
+            _doc = null;
+            _liste.Controls.Clear();
+            _anzeigen.Clear();
+        }
+
+        public void BeginInit() { }
+        public void EndInit() { }
+
+        private class ViewDocument : IPXV_Document, IPXV_DocInfoBar
+        {
+            private readonly AxPXV_Control _control;
+            public ViewDocument(AxPXV_Control control, CoreDocument core)
+            {
+                _control = control;
+                Core = core;
+            }
+            public CoreDocument Core { get; }
+            public IPXC_Document CoreDoc => Core;
+            public IPXV_TextEditor ActiveTextEditor => _control.AktiverEditor();
+            public IPXV_DocInfoBar InfoBar => this;
+            public bool Hidden { get; set; }
+            public void InvalidatePage(uint nPage, uint nFlags, object pInfo) => _control.WerteAnzeigen();
+            public void Close(uint nFlags) => _control.Schliessen();
+        }
+
+        /// <summary>Das Textfeld eines Formularfelds; Stop übernimmt den geschriebenen Text in das Feld.</summary>
+        private class TextEditor : IPXV_TextEditor, IUIX_Edit, IUIX_Obj
+        {
+            private readonly TextBox _box;
+            public TextEditor(TextBox box) { _box = box; }
+            public IUIX_Edit EditCtl => this;
+            public IPXC_Annotation Annot => ((FormField)_box.Tag).Widgets.First();
+            public void Stop(bool bCancel)
+            {
+                if (!bCancel) Uebernehmen(_box);
+            }
+            public string Text { get => _box.Text; set => _box.Text = value; }
+            public bool Multiline => _box.Multiline;
+            public IUIX_Obj Obj => this;
+            public void PushImpl(IUIX_ObjImpl impl, bool b) { }
+            public void PopImpl(IUIX_ObjImpl impl) { }
+            public tagRECT Rect => new tagRECT { left = _box.Left, top = _box.Top, right = _box.Right, bottom = _box.Bottom };
+            public void SetInputFocus(bool bIgnoreVisibility) => _box.Focus();
+        }
+    }
+}
