@@ -3,8 +3,6 @@ using System.Collections.Generic;
 using System.Data.SQLite;
 using Infragistics.Win;
 using Infragistics.Win.UltraWinToolbars;
-using GARRILIX.FormularTypes;
-using Client.Models;
 using Dapper;
 using Infragistics.Win.UltraWinEditors;
 using System.Drawing;

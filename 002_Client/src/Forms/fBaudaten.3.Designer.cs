@@ -1,4 +1,3 @@
-using Client.UIElements;
 
 namespace Client.Forms
 {

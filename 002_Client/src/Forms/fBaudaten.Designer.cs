@@ -67,6 +67,7 @@ namespace Client.Forms
             if (string.Equals(this._bauvorhaben.VerfasserAbs9, "J")) ucVerfasserAbs9.Checked = true;
             utVerfasserArchitektennr.DataBindings.Add(new System.Windows.Forms.Binding("Value", this._bauvorhaben, "VerfasserArchitektenNummer"));
             utVerfasserLand.DataBindings.Add(new System.Windows.Forms.Binding("Value", this._bauvorhaben, "VerfasserLand"));
+            utVerfasserLandNiederlassung.DataBindings.Add(new System.Windows.Forms.Binding("Value", this._bauvorhaben, "VerfasserLandNiederlassung"));
             utVerfasserBerufsbezeichnung.DataBindings.Add(new System.Windows.Forms.Binding("Value", this._bauvorhaben, "VerfasserBerufsbezeichnung"));
             utVerfasserBundesland.DataBindings.Add(new System.Windows.Forms.Binding("Value", this._bauvorhaben, "VerfasserAnzeigeBundesland"));
             utVerfasserBerechtigter.DataBindings.Add(new System.Windows.Forms.Binding("Value", this._bauvorhaben, "VerfasserBauvorlageberechtigter"));

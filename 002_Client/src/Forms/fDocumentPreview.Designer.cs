@@ -118,14 +118,14 @@ namespace Client.Forms
             // 
             // ofd
             // 
-            this.ofd.DefaultExt = "form";
+            this.ofd.DefaultExt = "formular";
             this.ofd.Filter = "Formulardaten|*.formular";
             this.ofd.RestoreDirectory = true;
             this.ofd.Title = "Formulardaten laden";
             // 
             // sfd
             // 
-            this.sfd.DefaultExt = "form";
+            this.sfd.DefaultExt = "formular";
             this.sfd.Filter = "Formulardaten|*.formular";
             this.sfd.RestoreDirectory = true;
             this.sfd.Title = "Formulardaten speichern";

@@ -57,7 +57,7 @@ namespace Client.Forms
             if (formular == null)
                 return;
 
-            using (var editor = new fEditFormularName(_formular.Name, formular.Name, _db))
+            using (var editor = new fEditFormularName(formular.FormularType, formular.Name, _db))
             {
                 if (editor.ShowDialog() == DialogResult.OK)
                 {

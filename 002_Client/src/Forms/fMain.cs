@@ -1,4 +1,6 @@
 using System;
+using System.Collections.Generic;
+using System.IO;
 using System.Windows.Forms;
 using Client.Extensions;
 using Client.Helper;
@@ -6,6 +8,8 @@ using Client.Interfaces;
 using Client.Objects;
 using Infragistics.Win.UltraWinToolbars;
 using Microsoft.WindowsAPICodePack.Dialogs;
+using Newtonsoft.Json;
+using Normetor.FormularTypes;
 using Resources = Client.Properties.Resources;
 
 namespace Client.Forms
@@ -18,6 +22,7 @@ namespace Client.Forms
         private readonly IDb _db;
         private readonly Form _splashScreen;
         private readonly string _toOpen;
+        private fDocumentPreview _preview;
 
         public fMain(IDb db, Form splashScreen, string toOpen)
         {
@@ -42,6 +47,56 @@ namespace Client.Forms
                     _splashScreen.Close();
             }
             Activate();
+            if (_toOpen != null)
+                DateiOeffnen(_toOpen);
+        }
+
+        private void FMain_FormClosed(object sender, FormClosedEventArgs e)
+        {
+            // Die Vorschau schließt sich nur verborgen wirklich.
+            if (_preview != null && !_preview.IsDisposed)
+            {
+                _preview.Hide();
+                _preview.Close();
+                _preview.Dispose();
+            }
+        }
+
+        /// <summary>
+        /// Öffnet das Formular in der einen Vorschau des Programms; gelingt das nicht, erscheint errorMessage.
+        /// </summary>
+        public void ShowDocumentPreview(IWin32Window owner, ServerFormular formular, IEnumerable<object> persons, fDocumentPreview.Mode mode, bool readOnly = false,
+            byte[] savedData = null, string errorMessage = "Das Formular konnte nicht geladen werden!", ServerFormular formularFrom = null)
+        {
+            if (_preview == null || _preview.IsDisposed)
+                _preview = new fDocumentPreview(_db);
+            if (!_preview.OpenDocument(owner, formular, persons, mode, readOnly, savedData, formularFrom))
+                (owner as Form ?? this).ShowMessageBox(errorMessage, null, Constants.Caption, TaskDialogStandardButtons.Ok, TaskDialogStandardIcon.Error);
+        }
+
+        /// <summary>
+        /// Öffnet eine gespeicherte Formulardatei (.formular) mit ihren Daten in der Vorschau.
+        /// </summary>
+        private void DateiOeffnen(string datei)
+        {
+            FormularDataFile daten = null;
+            try
+            {
+                daten = JsonConvert.DeserializeObject<FormularDataFile>(File.ReadAllText(datei));
+            }
+            catch (Exception)
+            {
+                // Fehlende oder fremde Dateien melden wir unten.
+            }
+            var formular = daten?.FormularId == null ? null : _db.GetFormularById(daten.FormularId);
+            if (formular == null)
+            {
+                this.ShowMessageBox("Die Datei " + datei + " konnte nicht geöffnet werden!", "Sie ist keine Formulardatei oder ihr Formular ist nicht vorhanden.",
+                    Constants.Caption, TaskDialogStandardButtons.Ok, TaskDialogStandardIcon.Error);
+                return;
+            }
+            ShowDocumentPreview(this, formular, null, fDocumentPreview.Mode.Schueler, savedData: daten.Data,
+                errorMessage: $"Das Formular {formular.Alias} ({formular.Name}) konnte nicht geladen werden!");
         }
 
         /// <summary>
@@ -60,6 +115,40 @@ namespace Client.Forms
         {
             switch (e.Tool.Key)
             {
+                case "Formularauswahl":
+                    using (var f = new fFormularAuswahl(_db))
+                        f.ShowDialog(this);
+                    break;
+                case "Bonusformulare":
+                    using (var f = new fFormularAuswahl(_db, null, int.TryParse(Config.BonusformularGruppe, out var gruppe) ? gruppe : -1))
+                        f.ShowDialog(this);
+                    break;
+                case "GespeicherteFormulare":
+                    using (var f = new fGespeicherteFormulare(null, _db))
+                    {
+                        if (f.ShowDialog(this) == DialogResult.OK && f.SelectedFormular != null)
+                        {
+                            var formular = _db.GetFormularById(f.SelectedFormular.FormularType);
+                            if (formular == null)
+                                this.ShowMessageBox("Das Formular der gespeicherten Daten ist nicht vorhanden!", null, Constants.Caption, TaskDialogStandardButtons.Ok, TaskDialogStandardIcon.Error);
+                            else
+                                ShowDocumentPreview(this, formular, null, fDocumentPreview.Mode.Schueler, savedData: f.SelectedFormular.Data,
+                                    errorMessage: $"Das Formular {formular.Alias} ({formular.Name}) konnte nicht geladen werden!");
+                        }
+                    }
+                    break;
+                case "Neuigkeiten":
+                    using (var f = new fFormularHistorie(_db, null))
+                        f.ShowDialog(this);
+                    break;
+                case "BauvorhabenVerwalten":
+                    using (var f = new fMandantenListe(_db, false))
+                        f.ShowDialog(this);
+                    break;
+                case "BauvorhabenWechseln":
+                    using (var f = new fMandantenListe(_db, true))
+                        f.ShowDialog(this);
+                    break;
                 case "Proxy":
                     using (var f = new fProxy(_db))
                         f.ShowDialog(this);

@@ -65,7 +65,7 @@ namespace Client.Forms
             var merge = string.Empty;
             var cancel = string.Empty;
             // This stays Schueler if _mode matches neither case.
-            var person = Person.Schueler;
+            var person = Helper.Person.Schueler;
 
             switch (_mode)
             {
@@ -81,7 +81,7 @@ namespace Client.Forms
                     cancel =
                         "Abbrechen" + "\n" +
                         "Es werden keine Schülerdaten importiert";
-                    person = Person.Schueler;
+                    person = Helper.Person.Schueler;
                     break;
                 case PersonListeMode.Lehrer:
                     topic = "Sollen die bestehenden Lehrerdaten ersetzt oder beibehalten werden?";
@@ -95,7 +95,7 @@ namespace Client.Forms
                     cancel =
                         "Abbrechen" + "\n" +
                         "Es werden keine Lehrerdaten importiert";
-                    person = Person.Lehrer;
+                    person = Helper.Person.Lehrer;
                     break;
             }
             if (dataExits)

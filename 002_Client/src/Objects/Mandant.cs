@@ -89,6 +89,7 @@ namespace Client.Objects
       public string VerfasserAbs9 { get; set; }
       public string VerfasserArchitektenNummer { get; set; }
       public string VerfasserLand { get; set; }
+      public string VerfasserLandNiederlassung { get; set; }
       public string VerfasserBerufsbezeichnung { get; set; }
       public string VerfasserAnzeigeBundesland { get; set; }
       public string VerfasserBauvorlageberechtigter { get; set; }

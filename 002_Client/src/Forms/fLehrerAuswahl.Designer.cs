@@ -1,0 +1,97 @@
+namespace Client.Forms
+{
+    partial class fLehrerAuswahl
+    {
+        /// <summary>
+        /// Erforderliche Designervariable.
+        /// </summary>
+        private System.ComponentModel.IContainer components = null;
+
+        /// <summary>
+        /// Verwendete Ressourcen bereinigen.
+        /// </summary>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && (components != null))
+            {
+                components.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
+        #region Vom Windows Form-Designer generierter Code
+
+        private void InitializeComponent()
+        {
+            this.ulLehrer = new Infragistics.Win.Misc.UltraLabel();
+            this.clbLehrer = new System.Windows.Forms.CheckedListBox();
+            this.ubOK = new Infragistics.Win.Misc.UltraButton();
+            this.ubCancel = new Infragistics.Win.Misc.UltraButton();
+            this.SuspendLayout();
+            // 
+            // ulLehrer
+            // 
+            this.ulLehrer.Location = new System.Drawing.Point(12, 10);
+            this.ulLehrer.Size = new System.Drawing.Size(356, 20);
+            this.ulLehrer.TabIndex = 0;
+            this.ulLehrer.Text = "&Lehrer:";
+            this.ulLehrer.Name = "ulLehrer";
+            // 
+            // clbLehrer
+            // 
+            this.clbLehrer.CheckOnClick = true;
+            this.clbLehrer.Location = new System.Drawing.Point(12, 32);
+            this.clbLehrer.Size = new System.Drawing.Size(356, 250);
+            this.clbLehrer.TabIndex = 1;
+            this.clbLehrer.Name = "clbLehrer";
+            // 
+            // ubOK
+            // 
+            this.ubOK.Location = new System.Drawing.Point(180, 294);
+            this.ubOK.Size = new System.Drawing.Size(90, 25);
+            this.ubOK.TabIndex = 8;
+            this.ubOK.Text = "&OK";
+            this.ubOK.Click += new System.EventHandler(this.UbOK_Click);
+            this.ubOK.Name = "ubOK";
+            // 
+            // ubCancel
+            // 
+            this.ubCancel.Location = new System.Drawing.Point(276, 294);
+            this.ubCancel.Size = new System.Drawing.Size(90, 25);
+            this.ubCancel.TabIndex = 9;
+            this.ubCancel.Text = "Abbrechen";
+            this.ubCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel;
+            this.ubCancel.CausesValidation = false;
+            this.ubCancel.Name = "ubCancel";
+            // 
+            // fLehrerAuswahl
+            // 
+            this.AcceptButton = this.ubOK;
+            this.CancelButton = this.ubCancel;
+            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+            this.ClientSize = new System.Drawing.Size(380, 330);
+            this.Controls.Add(this.ubCancel);
+            this.Controls.Add(this.ubOK);
+            this.Controls.Add(this.clbLehrer);
+            this.Controls.Add(this.ulLehrer);
+            this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog;
+            this.MaximizeBox = false;
+            this.MinimizeBox = false;
+            this.Name = "fLehrerAuswahl";
+            this.ShowInTaskbar = false;
+            this.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent;
+            this.Text = "Lehrerauswahl";
+            this.ResumeLayout(false);
+            this.PerformLayout();
+
+        }
+
+        #endregion
+
+        private Infragistics.Win.Misc.UltraLabel ulLehrer;
+        private System.Windows.Forms.CheckedListBox clbLehrer;
+        private Infragistics.Win.Misc.UltraButton ubOK;
+        private Infragistics.Win.Misc.UltraButton ubCancel;
+    }
+}
