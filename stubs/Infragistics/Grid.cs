@@ -449,6 +449,13 @@ namespace Infragistics.Win.UltraWinGrid
             Erneuern();
         }
 
+        protected override void OnVisibleChanged(EventArgs e)
+        {
+            base.OnVisibleChanged(e);
+            // Das DataGridView wählt beim Erscheinen seine erste Zeile: die Auswahl des Modells gilt.
+            if (Visible) AnsichtErneuern();
+        }
+
         protected override void OnGotFocus(EventArgs e)
         {
             base.OnGotFocus(e);
@@ -508,6 +515,13 @@ namespace Infragistics.Win.UltraWinGrid
         private void View_SelectionChanged(object sender, EventArgs e)
         {
             if (_sync) return;
+            // Nur der Benutzer (im fokussierten Raster) ändert die Auswahl; eine eigene Auswahl des DataGridView
+            // (etwa der ersten Zeile beim Erscheinen) wird durch die des Modells ersetzt.
+            if (!_view.ContainsFocus)
+            {
+                AnsichtErneuern();
+                return;
+            }
             Selected.Rows.List.Clear();
             Selected.Rows.List.AddRange(_view.SelectedRows.Cast<DataGridViewRow>().OrderBy(r => r.Index).Select(r => (UltraGridRow)r.Tag));
             _activeRow = _view.CurrentRow?.Tag as UltraGridRow;
