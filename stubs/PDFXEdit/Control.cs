@@ -63,7 +63,13 @@ namespace AxPDFXEdit
             if (stream.CanSeek) stream.Position = 0;
             var ms = new MemoryStream();
             stream.CopyTo(ms);
-            _doc = new ViewDocument(this, new CoreDocument(ms.ToArray()));
+            var core = new CoreDocument(ms.ToArray());
+            // Wie beim SDK zeigt die Ansicht jede Änderung eines Feldwerts.
+            core.Geaendert += () =>
+            {
+                if (!_anzeige) WerteAnzeigen();
+            };
+            _doc = new ViewDocument(this, core);
             FelderAnzeigen();
         }
 
@@ -79,8 +85,15 @@ namespace AxPDFXEdit
                 {
                     _liste.Controls.Add(new Label { Text = feld.FullName, Location = new Point(8, y + 3), Size = new Size(200, 20), AutoEllipsis = true });
                     var box = new TextBox { Name = feld.FullName, Location = new Point(212, y), Width = 420, Tag = feld };
-                    box.Leave += (s, e) => Uebernehmen(box);
-                    _anzeigen.Add(() => box.Text = feld.GetValueText() ?? "");
+                    box.TextChanged += (s, e) =>
+                    {
+                        if (!_anzeige) Uebernehmen(box);
+                    };
+                    _anzeigen.Add(() =>
+                    {
+                        var wert = feld.GetValueText() ?? "";
+                        if (box.Text != wert) box.Text = wert;
+                    });
                     _liste.Controls.Add(box);
                     y += 28;
                 }

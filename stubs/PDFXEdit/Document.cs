@@ -50,6 +50,11 @@ namespace PDFXEdit
         /// <summary>Die Felder mit Wert (ohne Unterfelder), in der Reihenfolge des Formulars.</summary>
         internal List<FormField> Felder { get; } = new List<FormField>();
 
+        /// <summary>Ein Feldwert hat sich geändert.</summary>
+        internal event Action Geaendert;
+
+        internal void OnGeaendert() => Geaendert?.Invoke();
+
         /// <summary>Öffnet die Bytes; die Feld-Objekte bleiben und greifen auf die Felder des neuen Dokuments zu.</summary>
         private void Laden(byte[] bytes)
         {
@@ -233,6 +238,7 @@ namespace PDFXEdit
                 w.Setzen(false);
                 if (_field.Elements.GetName("/V") == "/" + w.OnValue) _field.Elements.SetName("/V", "/Off");
             }
+            _doc.OnGeaendert();
         }
 
         internal void SetValueText(string text)
@@ -242,6 +248,7 @@ namespace PDFXEdit
                 try
                 {
                     tf.Text = text;
+                    _doc.OnGeaendert();
                     return;
                 }
                 catch (Exception)
@@ -251,6 +258,7 @@ namespace PDFXEdit
             }
             _field.Elements.SetValue("/V", new PdfString(text ?? "", PdfStringEncoding.Unicode));
             _doc.NeedAppearances();
+            _doc.OnGeaendert();
         }
 
         /// <summary>Setzt einen Wert aus dem FDF: Text oder den Namen des gewählten Kästchens.</summary>

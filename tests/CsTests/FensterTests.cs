@@ -20,6 +20,13 @@ namespace CsTests
         /// <summary>Ein Start wie beim Programm: frische Daten, fStart.Init gegen den Server-Stand-in.</summary>
         internal static IDb Starten()
         {
+            // Was ein früherer Test offen ließ, schließt hier.
+            foreach (var f in Application.OpenForms.Cast<Form>().ToArray())
+            {
+                f.Hide();
+                f.Close();
+                f.Dispose();
+            }
             ServerFixture.FrischeDaten();
             using (var start = new fStart())
                 return Dialoge.Ausfuehren(() => start.Init(false));
@@ -32,7 +39,7 @@ namespace CsTests
             return m;
         }
 
-        internal static fDocumentPreview Vorschau() => Application.OpenForms.OfType<fDocumentPreview>().Single();
+        internal static fDocumentPreview Vorschau() => Application.OpenForms.OfType<fDocumentPreview>().Single(v => v.Visible);
 
         internal static string Feld(Form f, string name) => Dialoge.AlleControls(f).OfType<TextBox>().Single(t => t.Name == name).Text;
 

@@ -94,6 +94,7 @@ namespace CsTests
             Gesehen.Clear();
             Texte.Clear();
             var vorher = new HashSet<Form>(Application.OpenForms.Cast<Form>());
+            Exception fehler = null;
             using (var timer = new Timer { Interval = 100 })
             {
                 timer.Tick += (s, e) =>
@@ -103,11 +104,26 @@ namespace CsTests
                         if (vorher.Contains(f) || Gesehen.Contains(f) || !f.Visible || !f.Modal) continue;
                         Gesehen.Add(f);
                         Texte.Add(string.Join("|", new[] { f.Text }.Concat(AlleControls(f).Select(c => c.Text))));
-                        if (handler == null || !handler(f)) Schliessen(f);
+                        // Außerhalb des Timer-Ereignisses, damit der Timer auch in verschachtelten Dialogen weiterläuft.
+                        f.BeginInvoke((Action)(() =>
+                        {
+                            try
+                            {
+                                if (handler == null || !handler(f)) Schliessen(f);
+                            }
+                            catch (Exception ex)
+                            {
+                                // Ein Fehler im Handler schließt das Fenster und kommt nach der Aktion zum Test zurück.
+                                fehler = fehler ?? ex;
+                                Schliessen(f);
+                            }
+                        }));
                     }
                 };
                 timer.Start();
-                return aktion();
+                var ergebnis = aktion();
+                if (fehler != null) throw new Exception("Fehler im Dialog: " + fehler, fehler);
+                return ergebnis;
             }
         }
 
