@@ -221,6 +221,12 @@ namespace CsTests
                         Klick(f, "ubZaehlerProtokoll");
                         return false;
                     }
+                    if (f is fEtikettenOffset)
+                    {
+                        Ctl<UltraNumericEditor>(f, "unWert").Value = 2;
+                        Klick(f, "ubOK");
+                        return true;
+                    }
                     if (!(f is fZaehlerProtokoll)) return false;
                     Assert.Equal(2, Zeilen(f, "ugProtokoll").Length);
                     Ctl<UltraNumericEditor>(f, "unWertVon").Value = 5;
@@ -230,7 +236,11 @@ namespace CsTests
                     Klick(f, "ubPrint");
                     var v = FensterTests.Vorschau();
                     Assert.Contains("Zählerprotokoll", v.Text);
-                    Assert.Contains("Nr. 7", Dialoge.AlleControls(v).OfType<TextBox>().Select(t => t.Text).First(t => t.Contains("Nr.")));
+                    Assert.Contains("Nr. 7", FensterTests.Feld(v, "Zeile1"));
+                    // Das Zählerprotokoll ist ein Etikettenformular: freie Etiketten auf dem ersten Blatt verschieben die Einträge.
+                    Dialoge.AlleControls(v).OfType<ToolStrip>().SelectMany(t => t.Items.Cast<ToolStripItem>()).Single(i => i.Name == "Etikettenoffset").PerformClick();
+                    Assert.DoesNotContain("Nr. 7", FensterTests.Feld(v, "Zeile1"));
+                    Assert.Contains("Nr. 7", FensterTests.Feld(v, "Zeile3"));
                     v.Close();
                     return false;
                 });

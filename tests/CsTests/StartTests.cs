@@ -80,6 +80,31 @@ namespace CsTests
         }
 
         [Fact]
+        public void ZweiterStart_BeendetSichUndLaesstDenErstenLaufen()
+        {
+            ServerFixture.FrischeDaten();
+            var info = new System.Diagnostics.ProcessStartInfo("mono", "Client.exe") { WorkingDirectory = ServerFixture.TestOrdner, UseShellExecute = false };
+            using (var erster = System.Diagnostics.Process.Start(info))
+            {
+                try
+                {
+                    System.Threading.Thread.Sleep(15000);
+                    Assert.False(erster.HasExited);
+                    using (var zweiter = System.Diagnostics.Process.Start(info))
+                    {
+                        Assert.True(zweiter.WaitForExit(30000));
+                        Assert.Equal(0, zweiter.ExitCode);
+                    }
+                    Assert.False(erster.HasExited);
+                }
+                finally
+                {
+                    erster.Kill();
+                }
+            }
+        }
+
+        [Fact]
         public void LicenseKey_PrueftNurDieFormDerMaske()
         {
             Assert.Equal("ABC-DEF-GH-IJK-LMNOP-QRS", LicenseKey.CheckLicense("ABC-DEF-GH-IJK-LMNOP-QRS").Key);
