@@ -121,6 +121,37 @@ namespace CsTests
             }
         }
 
+        /// <summary>Wählt im Dateidialog die Datei und bestätigt.</summary>
+        private static bool DateiWaehlen(Form f, string datei)
+        {
+            Dialoge.AlleControls(f).OfType<ComboBox>().First(c => c.DropDownStyle == ComboBoxStyle.DropDown).Text = datei;
+            Dialoge.AlleControls(f).OfType<Button>().First(b => b.Text.Replace("&", "") == "Save" || b.Text.Replace("&", "") == "Open").PerformClick();
+            return true;
+        }
+
+        [Fact]
+        public void Vorschau_SpeichernInDateiUndLaden()
+        {
+            var datei = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".formular");
+            using (var main = Hauptfenster(out var db))
+            {
+                db.SetSaveFormSetting(SaveForm.File);
+                main.ShowDocumentPreview(main, db.GetFormularById("BA-02"), null, fDocumentPreview.Mode.Schueler);
+                var v = FensterTests.Vorschau();
+                Ctl<TextBox>(v, "Beschreibung").Text = "aus der Datei";
+                StartTests.Werkzeug(v, "Save", f => DateiWaehlen(f, datei));
+                Assert.Contains("\"FormularId\":\"BA-02\"", File.ReadAllText(datei));
+                Assert.Empty(db.GetFormulare(null));
+
+                StartTests.Werkzeug(v, "ClearFields");
+                Assert.Equal("", FensterTests.Feld(v, "Beschreibung"));
+                StartTests.Werkzeug(v, "LoadFromFile", f => DateiWaehlen(f, datei));
+                Assert.Equal("aus der Datei", FensterTests.Feld(v, "Beschreibung"));
+                main.Close();
+            }
+            File.Delete(datei);
+        }
+
         [Fact]
         public void Druck_DemoVerweigert_MitLizenzZaehlerformularInDenOrdner()
         {
