@@ -160,9 +160,18 @@ namespace Infragistics.Win.UltraWinEditors
         public void EndInit() { }
     }
 
-    /// <summary>Zahlenfeld; Value ist ein Int32, leer DBNull.</summary>
+    /// <summary>Zahlenfeld; Value ist ein Int32, leer null.</summary>
     public class UltraNumericEditor : TextBox, ISupportInitialize
     {
+        public UltraNumericEditor()
+        {
+            // Ein leeres Feld ist null, auch für die Datenquelle (Mono setzt sonst DBNull in Nullable-Eigenschaften).
+            DataBindings.CollectionChanged += (s, e) =>
+            {
+                if (e.Element is Binding b) b.DataSourceNullValue = null;
+            };
+        }
+
         public event EventHandler ValueChanged;
 
         public object MinValue { get; set; }
@@ -176,7 +185,7 @@ namespace Infragistics.Win.UltraWinEditors
         {
             get
             {
-                if (!int.TryParse(Text.Trim(), out int v)) return DBNull.Value;
+                if (!int.TryParse(Text.Trim(), out int v)) return null;
                 if (MinValue != null) v = Math.Max(v, Convert.ToInt32(MinValue));
                 if (MaxValue != null) v = Math.Min(v, Convert.ToInt32(MaxValue));
                 return v;
