@@ -200,21 +200,21 @@ namespace Infragistics.Win.UltraWinToolbars
                     var props = tool.SharedProps;
                     if (!props.Visible) continue;
                     var appearance = (_manager.UseLargeImagesOnToolbar ? props.AppearancesLarge.Appearance : props.AppearancesSmall.Appearance) ?? props.AppearancesLarge.Appearance ?? props.AppearancesSmall.Appearance;
-                    var style = instance.InstanceProps.DisplayStyle != ToolDisplayStyle.Default ? instance.InstanceProps.DisplayStyle : props.DisplayStyle;
                     var image = appearance?.Image as Image;
                     var button = new ToolStripButton(props.Caption, image)
                     {
                         Name = tool.Key,
                         Enabled = props.Enabled,
                         ToolTipText = props.Caption,
-                        DisplayStyle = image == null ? ToolStripItemDisplayStyle.Text : style == ToolDisplayStyle.ImageOnlyOnToolbars ? ToolStripItemDisplayStyle.Image : ToolStripItemDisplayStyle.ImageAndText,
+                        // Auch bei ImageOnlyOnToolbars mit Beschriftung: die Bilder des Programms sind hier nur Platzhalter.
+                        DisplayStyle = image == null ? ToolStripItemDisplayStyle.Text : ToolStripItemDisplayStyle.ImageAndText,
                         TextImageRelation = TextImageRelation.ImageAboveText,
                     };
                     button.Click += (s, e) => _manager.OnToolClick(tool);
                     _strip.Items.Add(button);
                 }
             }
-            if (_strip.Items.Count > 0) Height = Math.Max(Height, size.Height + 14);
+            if (_strip.Items.Count > 0) Height = Math.Max(Height, size.Height + 30);
         }
     }
 }
