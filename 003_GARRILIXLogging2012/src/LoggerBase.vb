@@ -12,17 +12,30 @@ Friend MustInherit Class LoggerBase
     End Sub
 
     ''' <summary>
-    ''' Level des Moduls für die Ausgabe, sonst der Level der Ausgabe, sonst der globale Level. NotSet gibt an den nächsten weiter.
+    ''' Eine Ausgabe mit ihrem Worker; ihr Level ist der des Moduls für die Ausgabe, sonst der Level der Ausgabe,
+    ''' sonst der globale Level. NotSet gibt an den nächsten weiter.
     ''' </summary>
-    Protected Shared Function GetLevel(ByVal parent As ModulLogger, ByVal outputName As String, ByVal outputLevel As eLevel) As eLevel
+    Protected Sub New(ByVal parent As ModulLogger, ByVal outputName As String, ByVal output As OutputElement, ByVal worker As LoggerWorkerBase)
+        _worker = worker
         Dim modul = Logger.Config.Modules.Item(parent.ModulNameShort)
         If modul IsNot Nothing AndAlso modul.GetLevel(outputName) <> eLevel.NotSet Then
-            Return modul.GetLevel(outputName)
-        ElseIf outputLevel <> eLevel.NotSet Then
-            Return outputLevel
+            _level = modul.GetLevel(outputName)
+        ElseIf output.Level <> eLevel.NotSet Then
+            _level = output.Level
         Else
-            Return Logger.Config.Level
+            _level = Logger.Config.Level
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Die Ausgabe, wenn sie eingeschaltet ist und starten kann, sonst Nothing.
+    ''' </summary>
+    Protected Shared Function CreateIfEnabled(Of T As LoggerBase)(ByVal output As OutputElement, ByVal create As Func(Of T)) As T
+        Try
+            Return If(output.Enabled, create(), Nothing)
+        Catch
+            Return Nothing
+        End Try
     End Function
 
     Protected Friend Overridable Sub OnNewEntry(ByVal item As LogItem)

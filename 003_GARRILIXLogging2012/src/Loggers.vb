@@ -6,17 +6,11 @@ Class LoggerConsole
     Inherits LoggerBase
 
     Sub New(ByVal parent As ModulLogger)
-        MyBase.New(parent)
-        _worker = LoggerWorkerConsole.CreateInstance()
-        _level = GetLevel(parent, "Console", Logger.Config.Loggers.Console.Level)
+        MyBase.New(parent, "Console", Logger.Config.Loggers.Console, LoggerWorkerConsole.CreateInstance())
     End Sub
 
     Public Shared Function CreateInstance(ByVal parent As ModulLogger) As LoggerConsole
-        Try
-            Return If(Logger.Config.Loggers.Console.Enabled, New LoggerConsole(parent), Nothing)
-        Catch
-            Return Nothing
-        End Try
+        Return CreateIfEnabled(Logger.Config.Loggers.Console, Function() New LoggerConsole(parent))
     End Function
 End Class
 
@@ -24,17 +18,11 @@ Class LoggerDB
     Inherits LoggerBase
 
     Sub New(ByVal parent As ModulLogger)
-        MyBase.New(parent)
-        _worker = LoggerWorkerDB.CreateInstance()
-        _level = GetLevel(parent, "DB", Logger.Config.Loggers.DB.Level)
+        MyBase.New(parent, "DB", Logger.Config.Loggers.DB, LoggerWorkerDB.CreateInstance())
     End Sub
 
     Public Shared Function CreateInstance(ByVal parent As ModulLogger) As LoggerDB
-        Try
-            Return If(Logger.Config.Loggers.DB.Enabled, New LoggerDB(parent), Nothing)
-        Catch
-            Return Nothing
-        End Try
+        Return CreateIfEnabled(Logger.Config.Loggers.DB, Function() New LoggerDB(parent))
     End Function
 End Class
 
@@ -42,17 +30,11 @@ Class LoggerEventLog
     Inherits LoggerBase
 
     Sub New(ByVal parent As ModulLogger)
-        MyBase.New(parent)
-        _worker = LoggerWorkerEventLog.CreateInstance(parent)
-        _level = GetLevel(parent, "EventLog", Logger.Config.Loggers.EventLog.Level)
+        MyBase.New(parent, "EventLog", Logger.Config.Loggers.EventLog, LoggerWorkerEventLog.CreateInstance(parent))
     End Sub
 
     Public Shared Function CreateInstance(ByVal parent As ModulLogger) As LoggerEventLog
-        Try
-            Return If(Logger.Config.Loggers.EventLog.Enabled, New LoggerEventLog(parent), Nothing)
-        Catch
-            Return Nothing
-        End Try
+        Return CreateIfEnabled(Logger.Config.Loggers.EventLog, Function() New LoggerEventLog(parent))
     End Function
 End Class
 
@@ -60,17 +42,11 @@ Class LoggerMail
     Inherits LoggerBase
 
     Sub New(ByVal parent As ModulLogger)
-        MyBase.New(parent)
-        _worker = LoggerWorkerMail.CreateInstance()
-        _level = GetLevel(parent, "Mail", Logger.Config.Loggers.Mail.Level)
+        MyBase.New(parent, "Mail", Logger.Config.Loggers.Mail, LoggerWorkerMail.CreateInstance())
     End Sub
 
     Public Shared Function CreateInstance(ByVal parent As ModulLogger) As LoggerMail
-        Try
-            Return If(Logger.Config.Loggers.Mail.Enabled, New LoggerMail(parent), Nothing)
-        Catch
-            Return Nothing
-        End Try
+        Return CreateIfEnabled(Logger.Config.Loggers.Mail, Function() New LoggerMail(parent))
     End Function
 End Class
 
@@ -78,17 +54,11 @@ Class LoggerMailXML
     Inherits LoggerBase
 
     Sub New(ByVal parent As ModulLogger)
-        MyBase.New(parent)
-        _worker = LoggerWorkerMailXML.CreateInstance()
-        _level = GetLevel(parent, "MailXML", Logger.Config.Loggers.MailXML.Level)
+        MyBase.New(parent, "MailXML", Logger.Config.Loggers.MailXML, LoggerWorkerMailXML.CreateInstance())
     End Sub
 
     Public Shared Function CreateInstance(ByVal parent As ModulLogger) As LoggerMailXML
-        Try
-            Return If(Logger.Config.Loggers.MailXML.Enabled, New LoggerMailXML(parent), Nothing)
-        Catch
-            Return Nothing
-        End Try
+        Return CreateIfEnabled(Logger.Config.Loggers.MailXML, Function() New LoggerMailXML(parent))
     End Function
 End Class
 
@@ -96,16 +66,10 @@ Class LoggerTCP
     Inherits LoggerBase
 
     Sub New(ByVal parent As ModulLogger)
-        MyBase.New(parent)
-        _worker = LoggerWorkerTCP.CreateInstance()
-        _level = GetLevel(parent, "TCP", Logger.Config.Loggers.TCP.Level)
+        MyBase.New(parent, "TCP", Logger.Config.Loggers.TCP, LoggerWorkerTCP.CreateInstance())
     End Sub
 
     Public Shared Function CreateInstance(ByVal parent As ModulLogger) As LoggerTCP
-        Try
-            Return If(Logger.Config.Loggers.TCP.Enabled, New LoggerTCP(parent), Nothing)
-        Catch
-            Return Nothing
-        End Try
+        Return CreateIfEnabled(Logger.Config.Loggers.TCP, Function() New LoggerTCP(parent))
     End Function
 End Class

@@ -449,13 +449,6 @@ namespace Infragistics.Win.UltraWinGrid
             Erneuern();
         }
 
-        protected override void OnVisibleChanged(EventArgs e)
-        {
-            base.OnVisibleChanged(e);
-            // Das DataGridView wählt beim Erscheinen seine erste Zeile: die Auswahl des Modells gilt.
-            if (Visible) AnsichtErneuern();
-        }
-
         protected override void OnGotFocus(EventArgs e)
         {
             base.OnGotFocus(e);
