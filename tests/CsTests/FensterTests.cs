@@ -87,6 +87,15 @@ namespace CsTests
                 vorschau.Close();
                 Assert.False(vorschau.Visible);
                 Assert.False(vorschau.IsDisposed);
+                Assert.True(main.Enabled);
+
+                // Jede weitere Öffnung zeigt eine neue Vorschau: die verborgene erscheint unter Mono nicht wieder.
+                main.ShowDocumentPreview(main, db.GetFormularById("BA-02"), null, fDocumentPreview.Mode.Schueler);
+                Assert.True(vorschau.IsDisposed);
+                Assert.NotSame(vorschau, Vorschau());
+                Assert.False(main.Enabled);
+                Vorschau().Close();
+                Assert.True(main.Enabled);
 
                 Dialoge.Ausfuehren(() => main.ShowDocumentPreview(main, new Normetor.FormularTypes.ServerFormular { FormularId = "GibtEsNicht" }, null, fDocumentPreview.Mode.Schueler, errorMessage: "Fehlt!"));
                 Assert.Contains("Fehlt!", Dialoge.Texte.Single());

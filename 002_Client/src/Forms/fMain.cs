@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Windows.Forms;
@@ -53,7 +53,14 @@ namespace Client.Forms
 
         private void FMain_FormClosed(object sender, FormClosedEventArgs e)
         {
-            // Die Vorschau schließt sich nur verborgen wirklich.
+            VorschauSchliessen();
+        }
+
+        /// <summary>
+        /// Schließt die Vorschau für immer; sie schließt sich nur verborgen wirklich.
+        /// </summary>
+        private void VorschauSchliessen()
+        {
             if (_preview != null && !_preview.IsDisposed)
             {
                 _preview.Hide();
@@ -68,6 +75,10 @@ namespace Client.Forms
         public void ShowDocumentPreview(IWin32Window owner, ServerFormular formular, IEnumerable<object> persons, fDocumentPreview.Mode mode, bool readOnly = false,
             byte[] savedData = null, string errorMessage = "Das Formular konnte nicht geladen werden!", ServerFormular formularFrom = null)
         {
+            // Unter Mono erscheint eine verborgene Vorschau nach dem Wechsel ihres Besitzers nicht wieder:
+            // eine geschlossene Vorschau weicht darum einer neuen.
+            if (_preview != null && !_preview.Visible)
+                VorschauSchliessen();
             if (_preview == null || _preview.IsDisposed)
                 _preview = new fDocumentPreview(_db);
             if (!_preview.OpenDocument(owner, formular, persons, mode, readOnly, savedData, formularFrom))
