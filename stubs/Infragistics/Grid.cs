@@ -411,10 +411,13 @@ namespace Infragistics.Win.UltraWinGrid
                 var sorted = DisplayLayout.Bands[0].SortedColumns;
                 sorted.List.RemoveAll(x => !columns.List.Contains(x.Key));
                 Rows.List = items.Select(i => new UltraGridRow(i, columns)).ToList();
+                bool warAusgewaehlt = Selected.Rows.Count > 0;
                 Selected.Rows.List.Clear();
                 _activeRow = null;
                 foreach (var row in Rows.List) InitializeRow?.Invoke(this, new InitializeRowEventArgs(row));
                 Sortieren();
+                // Mit den alten Zeilen geht ihre Auswahl; das meldet die Tabelle wie jede Änderung der Auswahl.
+                if (warAusgewaehlt) AuswahlGeaendert(false);
             }
         }
 

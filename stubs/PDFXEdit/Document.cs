@@ -271,6 +271,7 @@ namespace PDFXEdit
                 foreach (var widget in _widgets) widget.Setzen(false);
                 var w = _widgets.FindIndex(x => x.OnValue == text);
                 if (w >= 0) CheckWidget((uint)w, true);
+                else _doc.OnGeaendert();
             }
             else if (Type == PXC_FormFieldType.FFT_Text)
             {

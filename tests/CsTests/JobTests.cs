@@ -41,6 +41,15 @@ namespace CsTests
 
         private static object[] Zeilen(Control root, string grid) => Ctl<UltraGrid>(root, grid).Rows.Select(r => r.ListObject).ToArray();
 
+        private static void WerkzeugKlicken(Form f, string key) => Dialoge.AlleControls(f).OfType<ToolStrip>().SelectMany(t => t.Items.Cast<ToolStripItem>()).Single(i => i.Name == key).PerformClick();
+
+        /// <summary>Der Wert eines Formularfelds im gedruckten PDF.</summary>
+        private static string PdfFeld(string datei, string feld)
+        {
+            using (var pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.ReadOnly))
+                return pdf.AcroForm.Fields[feld].Elements.GetString("/V");
+        }
+
         /// <summary>Das Programm mit frischen Daten, einem aktiven Bauvorhaben und dem Hauptfenster.</summary>
         private static fMain Hauptfenster(out IDb db)
         {
@@ -73,9 +82,17 @@ namespace CsTests
                     Klick(f, "ubFormular");
                     vorschau = FensterTests.Vorschau().Text;
                     FensterTests.Vorschau().Close();
+
+                    // Eine Suche ohne Treffer lässt kein Formular gewählt.
+                    Ctl<UltraTextEditor>(f, "utSuche").Text = "gibt es nicht";
+                    Assert.True(Dialoge.Warten(() => Zeilen(f, "ugFormulare").Length == 0, 5));
+                    Assert.Null(((fFormularAuswahl)f).SelectedFormular);
+                    Assert.Equal("", Ctl<UltraLabel>(f, "ulBeschreibungText").Text);
+                    Klick(f, "ubFormular");
                     return false;
                 });
                 Assert.Equal(new[] { "fFormularAuswahl", "fFormularHistorie", "fZaehlerProtokoll" }, Dialoge.Gesehen.Select(f => f.GetType().Name).Take(3));
+                Assert.Contains("Bitte wählen Sie ein Formular aus!", Dialoge.Texte.Last());
                 Assert.Contains("Formularhistorie für das Formular BA-01", Dialoge.Texte[1]);
                 Assert.Contains("Eingangsbestätigung", vorschau);
                 main.Close();
@@ -179,8 +196,14 @@ namespace CsTests
                 Assert.Equal("EB-" + DateTime.Today.Year, log.Key);
                 Assert.True(Dialoge.Warten(() => _server.Statistik().Skip(vorher).Any(l => l.Contains("\"DRUCK\"") && l.Contains("\"KundeId\":4711"))));
 
+                // Jeder Abzug zeigt die Nummer seiner Protokollzeile, die Vorschau danach die nächste.
+                Assert.Equal("Nr. 2", FensterTests.Feld(v, "Nummer"));
+                StartTests.Werkzeug(v, "Print", f => Dialoge.Klicke(f, "Ok"));
+                Assert.Equal(new[] { "Nr. 1", "Nr. 2" }, Directory.GetFiles(ordner, "*.pdf").OrderBy(d => d).Select(d => PdfFeld(d, "Nummer")));
+                Assert.Equal(new[] { 1, 2 }, db.GetZaehlerInfo(mandant, "BZ-01").Select(z => z.Nummer).OrderBy(n => n));
+
                 StartTests.Werkzeug(v, "Print", f => Dialoge.Klicke(f, "Cancel"));
-                Assert.Equal(2, db.GetFormularZaehler(mandant, "BZ-01"));
+                Assert.Equal(3, db.GetFormularZaehler(mandant, "BZ-01"));
                 main.Close();
             }
             Directory.Delete(ordner, true);
@@ -225,8 +248,12 @@ namespace CsTests
         [Fact]
         public void Zaehler_SetzenWarntBeimSenken_ProtokollFiltertUndDruckt()
         {
+            var ordner = Path.Combine(Path.GetTempPath(), "Druck_" + Guid.NewGuid().ToString("N"));
+            Environment.SetEnvironmentVariable("FORMULARE_DRUCKORDNER", ordner);
             using (var main = Hauptfenster(out var db))
             {
+                db.UpdateLizenzData(4711, "Bauamt", "TEST", null, "1");
+                Config.IsLicensed = true;
                 var mandant = db.GetAktivenMandant().Key;
                 using (var f = new fZaehlerSetzen(db, "BZ-01", "Eingangsbestätigung", "Eingangsbestätigung"))
                 {
@@ -252,6 +279,7 @@ namespace CsTests
                         Klick(f, "ubZaehlerProtokoll");
                         return false;
                     }
+                    if (f.Text == "Drucken") return Dialoge.Klicke(f, "Ok");
                     if (f is fEtikettenOffset)
                     {
                         Ctl<UltraNumericEditor>(f, "unWert").Value = 2;
@@ -266,17 +294,30 @@ namespace CsTests
                     Assert.Equal(new[] { 7 }, Zeilen(f, "ugProtokoll").Cast<ZaehlerInfo>().Select(z => z.Nummer));
                     Klick(f, "ubPrint");
                     var v = FensterTests.Vorschau();
-                    Assert.Contains("Zählerprotokoll", v.Text);
-                    Assert.Contains("Nr. 7", FensterTests.Feld(v, "Zeile1"));
-                    // Das Zählerprotokoll ist ein Etikettenformular: freie Etiketten auf dem ersten Blatt verschieben die Einträge.
-                    Dialoge.AlleControls(v).OfType<ToolStrip>().SelectMany(t => t.Items.Cast<ToolStripItem>()).Single(i => i.Name == "Etikettenoffset").PerformClick();
-                    Assert.DoesNotContain("Nr. 7", FensterTests.Feld(v, "Zeile1"));
-                    Assert.Contains("Nr. 7", FensterTests.Feld(v, "Zeile3"));
-                    v.Close();
+                    try
+                    {
+                        Assert.Contains("Zählerprotokoll", v.Text);
+                        Assert.Contains("Nr. 7", FensterTests.Feld(v, "Zeile1"));
+                        // Das Zählerprotokoll ist ein Etikettenformular: freie Etiketten auf dem ersten Blatt verschieben die Einträge.
+                        WerkzeugKlicken(v, "Etikettenoffset");
+                        // Übersprungene Etiketten bleiben leer, in der Vorschau wie im Druck.
+                        Assert.Equal("", FensterTests.Feld(v, "Zeile1") + FensterTests.Feld(v, "Zeile2"));
+                        Assert.Contains("Nr. 7", FensterTests.Feld(v, "Zeile3"));
+                        WerkzeugKlicken(v, "Print");
+                        var pdf = Directory.GetFiles(ordner, "*.pdf").Single();
+                        Assert.Equal("", PdfFeld(pdf, "Zeile1") + PdfFeld(pdf, "Zeile2"));
+                        Assert.Contains("Nr. 7", PdfFeld(pdf, "Zeile3"));
+                    }
+                    finally
+                    {
+                        // Auch bei einem Fehler: sonst bliebe das Protokoll hinter der Vorschau gesperrt.
+                        v.Close();
+                    }
                     return false;
                 });
                 main.Close();
             }
+            Directory.Delete(ordner, true);
         }
 
         [Fact]

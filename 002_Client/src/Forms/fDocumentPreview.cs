@@ -200,15 +200,17 @@ namespace Client.Forms
                         if (_formular.Zaehler && _replaceHelper != null && !string.IsNullOrEmpty(_mandantId))
                         {
                             _replaceHelper.ZaehlerWert = _db.GetFormularZaehler(_mandantId, _formular.FormularId).ToString();
+                            ReplacePersons();
                         }
 
                         // In the single-copy case the counter is likewise saved and advanced only
-                        // when PrintAll reports success.
+                        // when PrintAll reports success; the preview then shows the next number.
                         if (axPdfEdit.PrintAll(true, ref printOptions) && _formular.Zaehler && _replaceHelper != null && !string.IsNullOrEmpty(_mandantId))
                         {
                             _db.SaveZaehlerInfo(_mandantId, _formular.FormularId, _db.GetFormularZaehler(_mandantId, _formular.FormularId),
                                 _replaceHelper.ZaehlerKey);
                             _db.IncreaseFormularZaehler(_mandantId, _formular.FormularId);
+                            ReplacePersons();
                         }
                     }
 
@@ -663,7 +665,7 @@ namespace Client.Forms
             var liste = new List<object>();
             var i = 0;
             // Example: 10 labels per sheet, offset 2 and 5 persons give 7 entries, the first two
-            // blank instances. With offset 2 and 9 persons, 2 + 9 > 10 gives a full sheet of 10
+            // null, so the skipped labels stay empty. With offset 2 and 9 persons, 2 + 9 > 10 gives a full sheet of 10
             // placeholder instances.
             if ((_selectedPersons?.Count() ?? 0) + _offset <= _replaceHelper.EtikettenCount)
             {
@@ -672,7 +674,7 @@ namespace Client.Forms
                 {
                     for (i = 0; i < _offset; i++)
                     {
-                        liste.Add(Activator.CreateInstance(_personType));
+                        liste.Add(null);
                     }
                 }
 
