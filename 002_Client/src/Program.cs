@@ -39,8 +39,8 @@ namespace Client
 
         protected override void OnCreateMainForm()
         {
-            // Arguments are lower-cased here, so "-open" matches exactly and the path after it is
-            // lower-cased too.
+            // Arguments are lower-cased here, so "-open" matches in any case; the path after it is
+            // taken unchanged from the command line below.
             List<string> args = Environment.GetCommandLineArgs().Skip(1).Select(x => x.ToLower()).ToList();
             var removeDbPassword =
                 args.Any(x => x.Equals("-removeDbPassword", StringComparison.OrdinalIgnoreCase));
@@ -52,7 +52,7 @@ namespace Client
             // The bound makes sure a value follows; a trailing "-open" is ignored.
             if (open >= 0 && open < args.Count - 1)
             {
-                toOpen = args[open + 1];
+                toOpen = Environment.GetCommandLineArgs().Skip(1).ElementAt(open + 1);
             }
             MainForm = new fMain(db, SplashScreen, toOpen);
         }

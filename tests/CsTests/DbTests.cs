@@ -123,10 +123,10 @@ namespace CsTests
             Assert.Equal("1,2", _db.GetLizenziertePakete());
             Assert.InRange(_db.GetLastLizenzCheckDate().Value, DateTime.Now.AddMinutes(-1), DateTime.Now.AddMinutes(1));
 
-            _db.UpdateLastLizenzCheckDate(null);
-            Assert.Null(_db.GetLastLizenzCheckDate());
+            // Jede Prüfung vermerkt das Datum; ohne Pakete bleiben die gespeicherten.
             _db.UpdateLastLizenzCheckDate("3");
-            Assert.NotNull(_db.GetLastLizenzCheckDate());
+            Assert.Equal("3", _db.GetLizenziertePakete());
+            _db.UpdateLastLizenzCheckDate(null);
             Assert.Equal("3", _db.GetLizenziertePakete());
 
             _db.DeleteLizenzData();

@@ -103,7 +103,8 @@ namespace CsTests
             }
             Assert.True(Vorschau_Geschlossen(), "geschlossen");
 
-            var datei = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".formular");
+            // Groß- und Kleinschreibung zählen unter Linux: der Pfad gilt, wie er geschrieben ist.
+            var datei = Path.Combine(Path.GetTempPath(), "Antrag_" + Guid.NewGuid().ToString("N").ToUpper() + ".formular");
             File.WriteAllText(datei, JsonConvert.SerializeObject(new FormularDataFile { FormularId = "BA-02", Data = FdfMit("Beschreibung", "aus der Datei") }));
             try
             {

@@ -40,19 +40,43 @@ namespace CsTests
             Assert.False(Config.IsLicensed);
             Assert.True(Dialoge.Warten(() => _server.Statistik().Skip(vorher).Any(l => l.Contains("\"Aktion\":\"START\"") && l.Contains("\"KundeId\":0"))));
 
+            // Eine gespeicherte Lizenz, zuletzt vor 40 Tagen geprüft (der Test entfernt dafür das Passwort wie -removeDbPassword).
+            db = new Db(true);
+            db.UpdateLizenzData(4711, "Bauamt", "ABC-DEF-GH-IJK-LMNOP-QRS", null, "1");
+            LetztePruefungVerschieben(-40);
             _server.Beenden();
             db.ImportServerData(new Gruppe[0], null, null, null, null, null);
             try
             {
                 using (var start = new fStart())
                     db = Dialoge.Ausfuehren(() => start.Init(false));
+                Assert.Contains(Dialoge.Texte, t => t.Contains("Der Welrero-Server konnte nicht erreicht werden!"));
+                Assert.Equal(3, db.GetGruppen().Count());
+                // Der erste Start ohne Server beginnt einen neuen Zeitraum; ist auch der um, wird die Lizenz gelöscht.
+                Assert.True(Config.IsLicensed);
+                LetztePruefungVerschieben(-31);
+                using (var start = new fStart())
+                    db = Dialoge.Ausfuehren(() => start.Init(false));
+                Assert.Contains(Dialoge.Texte, t => t.Contains("seit mehr als 30 Tagen kein Kontakt"));
+                Assert.Null(db.GetLizenzData());
+                Assert.False(Config.IsLicensed);
             }
             finally
             {
                 _server.Starten();
             }
-            Assert.Contains(Dialoge.Texte, t => t.Contains("Der Welrero-Server konnte nicht erreicht werden!"));
-            Assert.Equal(3, db.GetGruppen().Count());
+        }
+
+        /// <summary>Verschiebt das gespeicherte Datum der letzten Lizenzprüfung in der Datenbank ohne Passwort.</summary>
+        private static void LetztePruefungVerschieben(int tage)
+        {
+            using (var con = new System.Data.SQLite.SQLiteConnection("Data Source=" + Path.Combine(Config.GetDataDirectory().FullName, "FormulareBau.db")))
+            using (var cmd = new System.Data.SQLite.SQLiteCommand("UPDATE Lizenz SET LastCheck = datetime(LastCheck, @tage)", con))
+            {
+                con.Open();
+                cmd.Parameters.AddWithValue("@tage", tage + " days");
+                cmd.ExecuteNonQuery();
+            }
         }
 
         [Fact]

@@ -414,20 +414,14 @@ namespace Client.Database
         }
 
         /// <summary>
-        /// Vermerkt eine erfolgreiche Prüfung (jetzt) mit den lizenzierten Paketen; null löscht das Datum der letzten Prüfung.
+        /// Vermerkt eine Prüfung (jetzt) mit den lizenzierten Paketen; mit null bleiben die gespeicherten Pakete.
+        /// fStart beginnt so beim ersten Start ohne Server nach langer Pause einen neuen Zeitraum von 30 Tagen.
         /// </summary>
         public void UpdateLastLizenzCheckDate(string paketIds)
         {
             using (var con = Open())
             {
-                if (paketIds == null)
-                {
-                    con.Execute("UPDATE Lizenz SET LastCheck = NULL");
-                }
-                else
-                {
-                    con.Execute("UPDATE Lizenz SET LastCheck = @jetzt, PaketIds = @paketIds", new { jetzt = DateTime.Now, paketIds });
-                }
+                con.Execute("UPDATE Lizenz SET LastCheck = @jetzt, PaketIds = COALESCE(@paketIds, PaketIds)", new { jetzt = DateTime.Now, paketIds });
             }
         }
 
