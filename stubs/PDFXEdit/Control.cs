@@ -1,6 +1,10 @@
 // Stand-in für das PDF-XChange Editor SDK (Namensraum AxPDFXEdit): das Steuerelement. Es zeigt die Felder des offenen
 // Formulars als einfache, rollbare Liste (Name und bearbeitbarer Wert, Kontrollkästchen für Kästchen und Optionsfelder);
-// Seiten werden nicht gerendert.
+// Seiten werden nicht gerendert. Jedes Textfeld ist ein Texteditor des SDK: es löst, soweit das Programm sie mit
+// EnableEventListening2 eingeschaltet hat, "e.document.textEditor.started" (Fokus), ".selChanged" (Text geändert) und
+// ".stopped" (Fokus verloren oder Stop) aus und gibt seine Tasten als UI_CODE_KEY an die mit PushImpl angemeldete
+// Implementierung weiter; setzt sie Handled, erreicht die Taste das Feld nicht. Eine Liste, die das Programm über die
+// Ansicht legt (Autofill-Vorschläge), zeigt alle ihre Zeilen.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -32,6 +36,8 @@ namespace AxPDFXEdit
         private readonly Panel _liste = new Panel { Dock = DockStyle.Fill, AutoScroll = true, BackColor = SystemColors.Window };
         private readonly List<Action> _anzeigen = new List<Action>();
         private readonly HashSet<int> _events = new HashSet<int>();
+        private readonly Dictionary<TextBox, IUIX_ObjImpl> _impls = new Dictionary<TextBox, IUIX_ObjImpl>();
+        private TextBox _bearbeitet;
         private ViewDocument _doc;
         private bool _anzeige;
 
@@ -48,11 +54,24 @@ namespace AxPDFXEdit
         public PXC_PagesLayout PagesLayoutMode { get; set; }
         public uint PagesCount => _doc?.Core.Count ?? 0;
 
-        /// <summary>Events werden angenommen; der Stand-in löst keine aus (kein Kontextmenü, kein Texteditor des SDK).</summary>
+        /// <summary>Schaltet ein Event ein oder aus; der Stand-in löst nur die des Texteditors aus (kein Kontextmenü).</summary>
         public void EnableEventListening2(int nEventID, bool bEnable)
         {
             if (bEnable) _events.Add(nEventID);
             else _events.Remove(nEventID);
+        }
+
+        protected override void OnControlAdded(ControlEventArgs e)
+        {
+            base.OnControlAdded(e);
+            // Was das Programm hinzufügt, liegt wie beim SDK über der Ansicht.
+            if (e.Control != _liste) e.Control.BringToFront();
+            // Monos ListBox.PreferredHeight zählt weder Rand noch Zeilenhöhe, mit IntegralHeight bliebe vom Vorschlag nur der Rand.
+            if (e.Control is ListBox liste)
+            {
+                liste.IntegralHeight = false;
+                liste.SizeChanged += (s, a) => liste.Height = liste.ItemHeight * liste.Items.Count + liste.Height - liste.ClientSize.Height;
+            }
         }
 
         public void GoToFirstPage() => _liste.AutoScrollPosition = Point.Empty;
@@ -87,7 +106,22 @@ namespace AxPDFXEdit
                     var box = new TextBox { Name = feld.FullName, Location = new Point(212, y), Width = 420, Tag = feld };
                     box.TextChanged += (s, e) =>
                     {
-                        if (!_anzeige) Uebernehmen(box);
+                        if (_anzeige) return;
+                        Uebernehmen(box);
+                        Ausloesen("e.document.textEditor.selChanged");
+                    };
+                    box.GotFocus += (s, e) =>
+                    {
+                        _bearbeitet = box;
+                        Ausloesen("e.document.textEditor.started");
+                    };
+                    box.LostFocus += (s, e) => Beenden(box);
+                    box.KeyDown += (s, e) =>
+                    {
+                        if (!_impls.TryGetValue(box, out var impl)) return;
+                        var ereignis = new Ereignis { Code = (int)UI_EVENT_CODES.UI_CODE_KEY, Param1 = (int)e.KeyCode };
+                        impl.OnEvent(new TextEditor(this, box), ereignis);
+                        if (ereignis.Handled) e.Handled = e.SuppressKeyPress = true;
                     };
                     _anzeigen.Add(() =>
                     {
@@ -128,6 +162,21 @@ namespace AxPDFXEdit
             if (box.Text != (feld.GetValueText() ?? "")) feld.SetValueText(box.Text);
         }
 
+        /// <summary>Löst das Event aus, wenn das Programm es eingeschaltet hat.</summary>
+        private void Ausloesen(string name)
+        {
+            var id = Inst.Str2ID(name, true);
+            if (_events.Contains(id)) OnEvent?.Invoke(this, new _IPXV_ControlEvents_OnEventEvent(id, new Ereignis(), this));
+        }
+
+        /// <summary>Beendet das Schreiben im Feld einmal: "stopped" folgt dem "started" desselben Felds.</summary>
+        private void Beenden(TextBox box)
+        {
+            if (_bearbeitet != box) return;
+            _bearbeitet = null;
+            Ausloesen("e.document.textEditor.stopped");
+        }
+
         /// <summary>Zeigt die Werte des Modells in den Eingabefeldern.</summary>
         internal void WerteAnzeigen()
         {
@@ -146,11 +195,13 @@ namespace AxPDFXEdit
         internal IPXV_TextEditor AktiverEditor()
         {
             var box = _liste.Controls.OfType<TextBox>().FirstOrDefault(b => b.Focused);
-            return box == null ? null : new TextEditor(box);
+            return box == null ? null : new TextEditor(this, box);
         }
 
         internal void Schliessen()
         {
+            Beenden(_bearbeitet);
+            _impls.Clear();
             _doc = null;
             _liste.Controls.Clear();
             _anzeigen.Clear();
@@ -176,22 +227,40 @@ namespace AxPDFXEdit
             public void Close(uint nFlags) => _control.Schliessen();
         }
 
-        /// <summary>Das Textfeld eines Formularfelds; Stop übernimmt den geschriebenen Text in das Feld.</summary>
+        /// <summary>Ein Event des Steuerelements oder eine Taste für die angemeldete Implementierung.</summary>
+        private class Ereignis : IEvent, IUIX_Event
+        {
+            public int Code { get; set; }
+            public int Param1 { get; set; }
+            public bool Handled { get; set; }
+            public int Result { get; set; }
+        }
+
+        /// <summary>Das Textfeld eines Formularfelds; Stop übernimmt den geschriebenen Text in das Feld und beendet das Schreiben.</summary>
         private class TextEditor : IPXV_TextEditor, IUIX_Edit, IUIX_Obj
         {
+            private readonly AxPXV_Control _control;
             private readonly TextBox _box;
-            public TextEditor(TextBox box) { _box = box; }
+            public TextEditor(AxPXV_Control control, TextBox box)
+            {
+                _control = control;
+                _box = box;
+            }
             public IUIX_Edit EditCtl => this;
             public IPXC_Annotation Annot => ((FormField)_box.Tag).Widgets.First();
             public void Stop(bool bCancel)
             {
                 if (!bCancel) Uebernehmen(_box);
+                _control.Beenden(_box);
             }
             public string Text { get => _box.Text; set => _box.Text = value; }
             public bool Multiline => _box.Multiline;
             public IUIX_Obj Obj => this;
-            public void PushImpl(IUIX_ObjImpl impl, bool b) { }
-            public void PopImpl(IUIX_ObjImpl impl) { }
+            public void PushImpl(IUIX_ObjImpl impl, bool b) => _control._impls[_box] = impl;
+            public void PopImpl(IUIX_ObjImpl impl)
+            {
+                if (_control._impls.TryGetValue(_box, out var da) && da == impl) _control._impls.Remove(_box);
+            }
             public tagRECT Rect => new tagRECT { left = _box.Left, top = _box.Top, right = _box.Right, bottom = _box.Bottom };
             public void SetInputFocus(bool bIgnoreVisibility) => _box.Focus();
         }

@@ -134,6 +134,20 @@ namespace CsTests
                 Assert.Equal("Eilt sehr", FensterTests.Feld(v, "Bemerkung"));
                 // Platzhalterfelder zeigen weiter das aktive Bauvorhaben, nicht den gespeicherten Wert.
                 Assert.Equal("Maier", FensterTests.Feld(v, "Bauherr"));
+
+                // Autofill: was im Feld geschrieben wird, ist beim Verlassen gespeichert und wird beim nächsten Schreiben angeboten.
+                var bemerkung = Ctl<TextBox>(v, "Bemerkung");
+                bemerkung.Focus();
+                bemerkung.Text = "Garage";
+                Ctl<TextBox>(v, "Bauherr").Focus();
+                Assert.Equal(new[] { "Garage" }, db.GetAutofillVorschlaege("Bemerkung", "Ga"));
+                bemerkung.Focus();
+                bemerkung.Text = "Ga";
+                Assert.Equal(new object[] { "Garage" }, Dialoge.AlleControls(v).OfType<ListBox>().Single().Items.Cast<object>());
+                foreach (var taste in new[] { Keys.Down, Keys.Return })
+                    typeof(Control).GetMethod("OnKeyDown", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(bemerkung, new object[] { new KeyEventArgs(taste) });
+                Assert.Equal("Garage", bemerkung.Text);
+                Assert.Empty(Dialoge.AlleControls(v).OfType<ListBox>());
                 main.Close();
             }
         }

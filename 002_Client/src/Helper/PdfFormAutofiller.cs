@@ -167,7 +167,8 @@ namespace Client.Helper {
             // PopImpl must run before ReleaseComObject, because the wrapper cannot be used after
             // release.
             _obj.PopImpl(this);
-            Marshal.ReleaseComObject(_obj);
+            // Without COM (Mono) the object is no runtime wrapper, and there is nothing to release.
+            if (Marshal.IsComObject(_obj)) Marshal.ReleaseComObject(_obj);
             _obj = null;
         }
 
