@@ -248,15 +248,26 @@ namespace Infragistics.Win.UltraWinEditors
         {
             foreach (var b in _buttons) Controls.Remove(b);
             _buttons.Clear();
-            int y = ItemOrigin.Y;
             foreach (var item in Items)
             {
-                var rb = new RadioButton { Text = item.DisplayText, UseMnemonic = UseMnemonics, AutoSize = true, Location = new Point(ItemOrigin.X, y) };
+                var rb = new RadioButton { Text = item.DisplayText, UseMnemonic = UseMnemonics };
                 rb.CheckedChanged += (s, e) => { if (((RadioButton)s).Checked) ValueChanged?.Invoke(this, EventArgs.Empty); };
                 _buttons.Add(rb);
                 Controls.Add(rb);
-                y += rb.PreferredSize.Height + ItemSpacingVertical;
             }
+            PerformLayout();
+        }
+
+        /// <summary>Wie die echte Optionsgruppe passen alle Einträge in die Größe des Steuerelements: jede Zeile so hoch
+        /// wie Schrift und Abstand, höchstens ein gleicher Teil der Höhe. Monos RadioButton zeigt seinen Text erst ab
+        /// einem Pixel über der Schrifthöhe.</summary>
+        protected override void OnLayout(LayoutEventArgs levent)
+        {
+            base.OnLayout(levent);
+            if (_buttons.Count == 0) return;
+            int zeile = Math.Min(Font.Height + 1 + ItemSpacingVertical, (ClientSize.Height - ItemOrigin.Y) / _buttons.Count);
+            for (int i = 0; i < _buttons.Count; i++)
+                _buttons[i].SetBounds(ItemOrigin.X, ItemOrigin.Y + i * zeile, ClientSize.Width - ItemOrigin.X, zeile);
         }
 
         public void BeginInit() { }

@@ -41,6 +41,13 @@ namespace CsTests
 
         private static object[] Zeilen(Control root, string grid) => Ctl<UltraGrid>(root, grid).Rows.Select(r => r.ListObject).ToArray();
 
+        /// <summary>Klickt die Option dorthin, wo sie in der Größe des Steuerelements steht: in die Mitte ihrer Zeile.</summary>
+        private static void OptionKlicken(UltraOptionSet os, int index)
+        {
+            var zeile = (os.ClientSize.Height - os.ItemOrigin.Y) / (double)os.Items.Count;
+            ((RadioButton)os.GetChildAtPoint(new System.Drawing.Point(os.ItemOrigin.X + 8, os.ItemOrigin.Y + (int)((index + 0.5) * zeile)))).PerformClick();
+        }
+
         private static void WerkzeugKlicken(Form f, string key) => Dialoge.AlleControls(f).OfType<ToolStrip>().SelectMany(t => t.Items.Cast<ToolStripItem>()).Single(i => i.Name == key).PerformClick();
 
         /// <summary>Der Wert eines Formularfelds im gedruckten PDF.</summary>
@@ -366,8 +373,17 @@ namespace CsTests
             using (var main = Hauptfenster(out var db))
             {
                 var erster = db.GetAktivenMandant();
+                int bearbeitet = 0;
                 StartTests.Werkzeug(main, "BauvorhabenVerwalten", f =>
                 {
+                    if (f is fBaudaten verworfen && bearbeitet++ == 1)
+                    {
+                        // Abbrechen verwirft, was eingetragen wurde.
+                        Ctl<UltraTextEditor>(verworfen, "utName").Value = "Verworfen";
+                        Ctl<UltraTextEditor>(verworfen, "utName").DataBindings[0].WriteValue();
+                        Klick(verworfen, "ubCancel");
+                        return true;
+                    }
                     if (f is fBaudaten b)
                     {
                         // Wie ein Benutzer: die Gruppe aufklappen, eintragen, die Felder verlassen.
@@ -381,6 +397,11 @@ namespace CsTests
                         Eintragen("utVerfasserName", "Architektin Roth");
                         Eintragen("utVerfasserLandNiederlassung", "Bayern");
                         Aufklappen(Ctl<Button>(b, "ubErstellerSicherheitVerfasser"));
+                        // Mit offener Gruppe reicht der Bildlauf bis unter OK.
+                        var ok = Ctl<Button>(b, "ubOK");
+                        int okUnten = ok.Height + b.VerticalScroll.Value;
+                        for (Control c = ok; c != b; c = c.Parent) okUnten += c.Top;
+                        Assert.True(b.AutoScrollMinSize.Height >= okUnten, b.AutoScrollMinSize.Height + " < " + okUnten);
                         Klick(b, "ubErstellerSicherheitVerfasser");
                         Assert.Equal("Architektin Roth", Ctl<UltraTextEditor>(b, "utErstellerSicherheitName").Text);
                         Klick(b, "ubOK");
@@ -390,6 +411,8 @@ namespace CsTests
                     Klick(f, "ubNeu");
                     var grid = Ctl<UltraGrid>(f, "ugMandant");
                     Assert.Equal(2, grid.Rows.Count);
+                    Assert.Equal("Anbau Schmidt", ((Mandant)grid.ActiveRow.ListObject).Name);
+                    Klick(f, "ubEdit");
                     Assert.Equal("Anbau Schmidt", ((Mandant)grid.ActiveRow.ListObject).Name);
                     Klick(f, "ubDuplicate");
                     Assert.Equal(3, grid.Rows.Count);
@@ -437,10 +460,11 @@ namespace CsTests
             {
                 StartTests.Werkzeug(main, "Proxy", f =>
                 {
-                    Ctl<UltraOptionSet>(f, "uoServer").Value = 2;
+                    // Jede Option ist sichtbar und an ihrem Platz anzuklicken.
+                    OptionKlicken(Ctl<UltraOptionSet>(f, "uoServer"), 2);
                     Ctl<UltraTextEditor>(f, "utAddress").Value = "proxy.local";
                     Ctl<UltraNumericEditor>(f, "unPort").Value = 3128;
-                    Ctl<UltraOptionSet>(f, "uoAuthentication").Value = 2;
+                    OptionKlicken(Ctl<UltraOptionSet>(f, "uoAuthentication"), 2);
                     Ctl<UltraTextEditor>(f, "utUser").Value = "anna";
                     Ctl<UltraTextEditor>(f, "utPassword").Value = "geheim";
                     f.ValidateChildren();

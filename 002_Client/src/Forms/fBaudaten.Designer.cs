@@ -128,8 +128,9 @@ namespace Client.Forms
         {
             //bottom of flpButtons. Since flpButtons is docked, its bottom is the same as the bottom of the
             //buttons and so the same coordinates can be used.
-            var flpButtonsBottom = flpButtons.PointToScreen(new Point(0, ubOK.Bottom + VerticalScroll.Value));
-            flpButtonsBottom = PointToClient(flpButtonsBottom);//convert to client coordinates
+            //Its layout position is taken as it is: under Mono a round trip through screen coordinates is cut
+            //off for a point outside the visible area.
+            var flpButtonsBottom = new Point(0, flpButtons.Top + ubOK.Bottom);
 
             //How much height do we need (calculated above, minus the same amount of space above the top of flpButtons)
             int height = flpButtonsBottom.Y + SystemInformation.CaptionHeight - Padding.Top - flpButtons.Margin.Top;

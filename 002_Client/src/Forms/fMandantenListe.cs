@@ -98,9 +98,8 @@ namespace Client.Forms
 
 			using (var frm = new fBaudaten(_db, mandant))
 			{
-				if (frm.ShowDialog(this) != DialogResult.OK) return;
-
-				if (Config.IsLicensed)
+				// After Abbrechen too the list is reloaded below: the editor changed the row's object.
+				if (frm.ShowDialog(this) == DialogResult.OK && Config.IsLicensed)
 				{
 					var mandanten = _db.GetMandanten();
 					Web.TransferEmail(_db.GetLizenzData().KundeId, mandanten?.Select(x => x.Mail).ToArray());
