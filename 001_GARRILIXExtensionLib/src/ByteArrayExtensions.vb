@@ -62,7 +62,7 @@ Public Module ByteArrayExtensions
     <System.Runtime.CompilerServices.Extension()> _
     Public Function ToHex(value() As Byte, index As Integer, length As Integer) As String
         Dim sb As New StringBuilder()
-        For i As Integer = index To length - 1
+        For i As Integer = index To Math.Min(index + length, value.Length) - 1
             sb.Append(value(i).ToString("X2") & " ")
         Next
         Return sb.ToString().Trim()

@@ -49,6 +49,9 @@ Public Class ExtensionLibTests
     Assert.Equal(daten, gepackt.Decompress())
     Assert.Equal("Geheim ß", "Geheim ß".Encrypt2().Decrypt2())
     Assert.NotEqual("Geheim", "Geheim".Encrypt2())
+    Dim bytes As Byte() = {&H85, &H2, &HFF, &HAE, &HEF}
+    Assert.Equal("02 FF AE", bytes.ToHex(1, 3))
+    Assert.Equal("FF AE EF", bytes.ToHex(2))
   End Sub
 
   <Fact>
