@@ -48,7 +48,7 @@ namespace CsTests
             ((RadioButton)os.GetChildAtPoint(new System.Drawing.Point(os.ItemOrigin.X + 8, os.ItemOrigin.Y + (int)((index + 0.5) * zeile)))).PerformClick();
         }
 
-        private static void WerkzeugKlicken(Form f, string key) => Dialoge.AlleControls(f).OfType<ToolStrip>().SelectMany(t => t.Items.Cast<ToolStripItem>()).Single(i => i.Name == key).PerformClick();
+        private static void WerkzeugKlicken(Form f, string key) => StartTests.WerkzeugItem(f, key).PerformClick();
 
         /// <summary>Der Wert eines Formularfelds im gedruckten PDF.</summary>
         private static string PdfFeld(string datei, string feld)

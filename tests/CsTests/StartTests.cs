@@ -142,12 +142,15 @@ namespace CsTests
 
         internal static void Werkzeug(Form main, string key, Func<Form, bool> handler = null)
         {
-            var item = Dialoge.AlleControls(main).OfType<ToolStrip>().SelectMany(t => t.Items.Cast<ToolStripItem>()).Single(i => i.Name == key);
+            var item = WerkzeugItem(main, key);
             Dialoge.Ausfuehren(() => item.PerformClick(), handler);
         }
 
-        internal static string Beschriftung(Form main, string key) =>
-            Dialoge.AlleControls(main).OfType<ToolStrip>().SelectMany(t => t.Items.Cast<ToolStripItem>()).Single(i => i.Name == key).Text;
+        internal static string Beschriftung(Form main, string key) => WerkzeugItem(main, key).Text;
+
+        /// <summary>Das Werkzeug der Symbolleisten des Fensters mit dem Schlüssel.</summary>
+        internal static ToolStripItem WerkzeugItem(Form f, string key) =>
+            Dialoge.AlleControls(f).OfType<ToolStrip>().SelectMany(t => t.Items.Cast<ToolStripItem>()).Single(i => i.Name == key);
 
         [Fact]
         public void Main_WerkzeugeOeffnenIhreFensterUndAendernDieEinstellungen()
