@@ -1,10 +1,12 @@
 // Stand-in für das PDF-XChange Editor SDK (Namensraum AxPDFXEdit): das Steuerelement. Es zeigt die Felder des offenen
 // Formulars als einfache, rollbare Liste (Name und bearbeitbarer Wert, Kontrollkästchen für Kästchen und Optionsfelder);
 // Seiten werden nicht gerendert. Jedes Textfeld ist ein Texteditor des SDK: es löst, soweit das Programm sie mit
-// EnableEventListening2 eingeschaltet hat, "e.document.textEditor.started" (Fokus), ".selChanged" (Text geändert) und
-// ".stopped" (Fokus verloren oder Stop) aus und gibt seine Tasten als UI_CODE_KEY an die mit PushImpl angemeldete
-// Implementierung weiter; setzt sie Handled, erreicht die Taste das Feld nicht. Eine Liste, die das Programm über die
-// Ansicht legt (Autofill-Vorschläge), zeigt alle ihre Zeilen.
+// EnableEventListening2 eingeschaltet hat und solange sein Dokument offen ist, "e.document.textEditor.started" (Fokus),
+// ".selChanged" (Text geändert) und ".stopped" (Ende des Schreibens oder Stop) aus und gibt seine Tasten als UI_CODE_KEY an
+// die mit PushImpl angemeldete Implementierung weiter; setzt sie Handled, erreicht die Taste das Feld nicht. Eine Liste,
+// die das Programm über die Ansicht legt (Autofill-Vorschläge), zeigt alle ihre Zeilen; geht der Fokus an sie oder gibt
+// das Fenster ihn kurz ab (Fenstermanager), bleibt das Feld der aktive Texteditor (ActiveTextEditor), bis der Fokus an
+// ein anderes Feld oder Kästchen der Ansicht geht oder das Dokument geschlossen wird.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -106,16 +108,24 @@ namespace AxPDFXEdit
                     var box = new TextBox { Name = feld.FullName, Location = new Point(212, y), Width = 420, Tag = feld };
                     box.TextChanged += (s, e) =>
                     {
-                        if (_anzeige) return;
+                        if (_anzeige || box.Parent != _liste) return;
                         Uebernehmen(box);
                         Ausloesen("e.document.textEditor.selChanged");
                     };
                     box.GotFocus += (s, e) =>
                     {
+                        // Ein Feld eines geschlossenen Dokuments ist kein Texteditor mehr; das aktive Feld bleibt es.
+                        if (box.Parent != _liste || _bearbeitet == box) return;
+                        if (_bearbeitet != null) Beenden(_bearbeitet);
                         _bearbeitet = box;
                         Ausloesen("e.document.textEditor.started");
                     };
-                    box.LostFocus += (s, e) => Beenden(box);
+                    // Geht der Fokus an ein Steuerelement, das das Programm über die Ansicht gelegt hat (Vorschlagsliste), oder bleibt das
+                    // Feld aktiv (Fenstermanager), schreibt man weiter im Feld; an ein anderes Feld oder Kästchen endet das Schreiben.
+                    box.Leave += (s, e) =>
+                    {
+                        if (ActiveControl != box && ActiveControl?.Parent != this) Beenden(box);
+                    };
                     box.KeyDown += (s, e) =>
                     {
                         if (!_impls.TryGetValue(box, out var impl)) return;
@@ -192,11 +202,7 @@ namespace AxPDFXEdit
         }
 
         /// <summary>Das Textfeld, in dem gerade geschrieben wird, als Texteditor; sonst null.</summary>
-        internal IPXV_TextEditor AktiverEditor()
-        {
-            var box = _liste.Controls.OfType<TextBox>().FirstOrDefault(b => b.Focused);
-            return box == null ? null : new TextEditor(this, box);
-        }
+        internal IPXV_TextEditor AktiverEditor() => _bearbeitet == null ? null : new TextEditor(this, _bearbeitet);
 
         internal void Schliessen()
         {

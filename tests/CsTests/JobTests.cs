@@ -50,6 +50,10 @@ namespace CsTests
 
         private static void WerkzeugKlicken(Form f, string key) => StartTests.WerkzeugItem(f, key).PerformClick();
 
+        /// <summary>Löst ein Ereignis des Steuerelements aus, wie Tastatur, Maus oder Fenstermanager es tun.</summary>
+        private static void Ausloesen(Control c, string methode, EventArgs e) =>
+            typeof(Control).GetMethod(methode, System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(c, new object[] { e });
+
         /// <summary>Der Wert eines Formularfelds im gedruckten PDF.</summary>
         private static string PdfFeld(string datei, string feld)
         {
@@ -152,9 +156,39 @@ namespace CsTests
                 bemerkung.Text = "Ga";
                 Assert.Equal(new object[] { "Garage" }, Dialoge.AlleControls(v).OfType<ListBox>().Single().Items.Cast<object>());
                 foreach (var taste in new[] { Keys.Down, Keys.Return })
-                    typeof(Control).GetMethod("OnKeyDown", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(bemerkung, new object[] { new KeyEventArgs(taste) });
+                    Ausloesen(bemerkung, "OnKeyDown", new KeyEventArgs(taste));
                 Assert.Equal("Garage", bemerkung.Text);
                 Assert.Empty(Dialoge.AlleControls(v).OfType<ListBox>());
+
+                // Mit der Maus: die Liste bekommt den Fokus, das Feld bleibt in Bearbeitung und nimmt den Vorschlag.
+                bemerkung.Text = "Ga";
+                var liste = Dialoge.AlleControls(v).OfType<ListBox>().Single();
+                liste.Focus();
+                liste.SelectedIndex = 0;
+                Ausloesen(liste, "OnMouseClick", new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0));
+                Assert.Equal("Garage", bemerkung.Text);
+                Assert.True(bemerkung.Focused);
+                Assert.Empty(Dialoge.AlleControls(v).OfType<ListBox>());
+                Ctl<TextBox>(v, "Bauherr").Focus();
+                Assert.Equal(new[] { "Garage" }, db.GetAutofillVorschlaege("Bemerkung", "G"));
+                main.Close();
+            }
+        }
+
+        [Fact]
+        public void Vorschau_FeldDesGeschlossenenFormularsIstKeinTexteditor()
+        {
+            using (var main = Hauptfenster(out var db))
+            {
+                main.ShowDocumentPreview(main, db.GetFormularById("BA-01"), null, fDocumentPreview.Mode.Schueler);
+                var v = FensterTests.Vorschau();
+                var bemerkung = Ctl<TextBox>(v, "Bemerkung");
+                StartTests.Werkzeug(v, "Close");
+                // Der Fenstermanager gibt den Fokus an das Feld zurück, das mit dem Dokument geschlossen wurde.
+                Ausloesen(bemerkung, "OnGotFocus", EventArgs.Empty);
+                bemerkung.Text = "nach dem Schließen";
+                Assert.False(v.Visible);
+                Assert.Empty(db.GetAutofillVorschlaege("Bemerkung", ""));
                 main.Close();
             }
         }
