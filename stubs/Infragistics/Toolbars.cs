@@ -210,7 +210,12 @@ namespace Infragistics.Win.UltraWinToolbars
                         DisplayStyle = image == null ? ToolStripItemDisplayStyle.Text : ToolStripItemDisplayStyle.ImageAndText,
                         TextImageRelation = TextImageRelation.ImageAboveText,
                     };
-                    button.Click += (s, e) => _manager.OnToolClick(tool);
+                    // Wie bei der echten Symbolleiste ist das Überlaufmenü zu, bevor das Programm den Klick bekommt.
+                    button.Click += (s, e) =>
+                    {
+                        _strip.OverflowButton.HideDropDown();
+                        _manager.OnToolClick(tool);
+                    };
                     _strip.Items.Add(button);
                 }
             }

@@ -180,7 +180,16 @@ namespace CsTests
                 Assert.Single(db.GetAutofillVorschlaege("Ort", ""));
                 Werkzeug(main, "AutofillLoeschen", f => Dialoge.Klicke(f, "Yes"));
                 Assert.Empty(db.GetAutofillVorschlaege("Ort", ""));
-                Werkzeug(main, "Optimieren");
+                // Aus dem Überlaufmenü: es ist zu, bevor die Meldung erscheint.
+                var ueberlauf = WerkzeugItem(main, "Optimieren").Owner.OverflowButton;
+                ueberlauf.ShowDropDown();
+                var offen = true;
+                Werkzeug(main, "Optimieren", f =>
+                {
+                    offen = ueberlauf.DropDown.Visible;
+                    return false;
+                });
+                Assert.False(offen);
                 Assert.Contains("Die Datenbank wurde optimiert.", Dialoge.Texte.Single());
             }
         }
