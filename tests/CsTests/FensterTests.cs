@@ -41,6 +41,13 @@ namespace CsTests
 
         internal static fDocumentPreview Vorschau() => Application.OpenForms.OfType<fDocumentPreview>().Single(v => v.Visible);
 
+        /// <summary>Öffnet das Formular in der Vorschau, wie das Hauptfenster es tut, und gibt die sichtbare Vorschau zurück.</summary>
+        internal static fDocumentPreview VorschauOeffnen(fMain main, IDb db, string formularId)
+        {
+            main.ShowDocumentPreview(main, db.GetFormularById(formularId), null, fDocumentPreview.Mode.Schueler);
+            return Vorschau();
+        }
+
         internal static string Feld(Form f, string name) => Dialoge.AlleControls(f).OfType<TextBox>().Single(t => t.Name == name).Text;
 
         [Fact]
@@ -78,8 +85,7 @@ namespace CsTests
             using (var main = new fMain(db, null, null))
             {
                 main.Show();
-                main.ShowDocumentPreview(main, db.GetFormularById("BA-01"), null, fDocumentPreview.Mode.Schueler);
-                var vorschau = Vorschau();
+                var vorschau = VorschauOeffnen(main, db, "BA-01");
                 Assert.True(vorschau.Visible, "sichtbar");
                 Assert.Equal("Maier", Feld(vorschau, "Bauherr"));
                 Assert.Equal("Neubau einer Garage", Feld(vorschau, "Vorhaben"));

@@ -115,8 +115,7 @@ namespace CsTests
         {
             using (var main = Hauptfenster(out var db))
             {
-                main.ShowDocumentPreview(main, db.GetFormularById("BA-01"), null, fDocumentPreview.Mode.Schueler);
-                var v = FensterTests.Vorschau();
+                var v = FensterTests.VorschauOeffnen(main, db, "BA-01");
                 Assert.Equal("ja", FensterTests.Feld(v, "Bauvorlageberechtigt"));
                 Assert.Equal("Österreich", FensterTests.Feld(v, "VerfasserLand"));
                 Assert.Equal("bis Ende " + (DateTime.Today.Year + 1), FensterTests.Feld(v, "Gueltig"));
@@ -180,8 +179,7 @@ namespace CsTests
         {
             using (var main = Hauptfenster(out var db))
             {
-                main.ShowDocumentPreview(main, db.GetFormularById("BA-01"), null, fDocumentPreview.Mode.Schueler);
-                var v = FensterTests.Vorschau();
+                var v = FensterTests.VorschauOeffnen(main, db, "BA-01");
                 var bemerkung = Ctl<TextBox>(v, "Bemerkung");
                 StartTests.Werkzeug(v, "Close");
                 // Der Fenstermanager gibt den Fokus an das Feld zurück, das mit dem Dokument geschlossen wurde.
@@ -208,8 +206,7 @@ namespace CsTests
             using (var main = Hauptfenster(out var db))
             {
                 db.SetSaveFormSetting(SaveForm.File);
-                main.ShowDocumentPreview(main, db.GetFormularById("BA-02"), null, fDocumentPreview.Mode.Schueler);
-                var v = FensterTests.Vorschau();
+                var v = FensterTests.VorschauOeffnen(main, db, "BA-02");
                 Ctl<TextBox>(v, "Beschreibung").Text = "aus der Datei";
                 StartTests.Werkzeug(v, "Save", f => DateiWaehlen(f, datei));
                 Assert.Contains("\"FormularId\":\"BA-02\"", File.ReadAllText(datei));
@@ -232,8 +229,7 @@ namespace CsTests
             using (var main = Hauptfenster(out var db))
             {
                 var mandant = db.GetAktivenMandant().Key;
-                main.ShowDocumentPreview(main, db.GetFormularById("BZ-01"), null, fDocumentPreview.Mode.Schueler);
-                var v = FensterTests.Vorschau();
+                var v = FensterTests.VorschauOeffnen(main, db, "BZ-01");
                 Assert.Equal("Nr. 1", FensterTests.Feld(v, "Nummer"));
                 StartTests.Werkzeug(v, "Print");
                 Assert.Contains("Demoversion", Dialoge.Texte.Single());
