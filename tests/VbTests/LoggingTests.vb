@@ -144,11 +144,8 @@ Public Class LoggingTests
   Public Sub Ereignisprotokoll_ErhaeltDenEintrag()
     Dim id = Guid.NewGuid().ToString("N")
     Logger.Message("Ereignis" & id, eLevel.Warning)
-    Assert.True(WarteAuf(Function()
-                           Using el As New EventLog("GARRILIX")
-                             Return el.Entries.Cast(Of EventLogEntry)().Any(Function(e) e.Message.Contains("Ereignis" & id))
-                           End Using
-                         End Function))
+    ' Registriert wird nur die Quelle des ersten protokollierenden Moduls; je nachdem steht der Eintrag in "GARRILIX" oder einem anderen Log
+    Assert.True(WarteAuf(Function() EventLog.GetEventLogs().Any(Function(el) el.Entries.Cast(Of EventLogEntry)().Any(Function(e) e.Message.Contains("Ereignis" & id)))))
   End Sub
 
   <Fact>
