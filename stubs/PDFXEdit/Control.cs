@@ -116,7 +116,7 @@ namespace AxPDFXEdit
                     {
                         // Ein Feld eines geschlossenen Dokuments ist kein Texteditor mehr; das aktive Feld bleibt es.
                         if (box.Parent != _liste || _bearbeitet == box) return;
-                        if (_bearbeitet != null) Beenden(_bearbeitet);
+                        Beenden(_bearbeitet);
                         _bearbeitet = box;
                         Ausloesen("e.document.textEditor.started");
                     };
@@ -182,7 +182,7 @@ namespace AxPDFXEdit
         /// <summary>Beendet das Schreiben im Feld einmal: "stopped" folgt dem "started" desselben Felds.</summary>
         private void Beenden(TextBox box)
         {
-            if (_bearbeitet != box) return;
+            if (box == null || _bearbeitet != box) return;
             _bearbeitet = null;
             Ausloesen("e.document.textEditor.stopped");
         }
