@@ -41,9 +41,9 @@ Public Module DatetimeExtensions
     <Runtime.CompilerServices.Extension()> _
     Public Function ToUnixTimestamp(value As DateTime) As Integer
         Dim unixStartTime As DateTime = New DateTime(1970, 1, 1)
-        Dim timestampSpan As TimeSpan = New TimeSpan(value.Ticks - unixStartTime.Ticks)
+        Dim timestampSpan As TimeSpan = New TimeSpan(value.ToUniversalTime().Ticks - unixStartTime.Ticks)
 
-        Return Convert.ToInt32(timestampSpan.TotalSeconds)
+        Return CInt(Math.Floor(timestampSpan.TotalSeconds))
     End Function
 
     ''' <summary>

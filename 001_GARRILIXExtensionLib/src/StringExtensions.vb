@@ -98,6 +98,9 @@ Public Module StringExtensions
       Return String.Empty
     Else
       value = value.Replace("&", "&amp;")
+      value = value.Replace("<", "&lt;")
+      value = value.Replace(">", "&gt;")
+      value = value.Replace("""", "&quot;")
       value = value.Replace("ä", "&auml;")
       value = value.Replace("Ä", "&Auml;")
       value = value.Replace("ö", "&ouml;")
@@ -121,13 +124,13 @@ Public Module StringExtensions
   <Runtime.CompilerServices.Extension()> Public Function EncryptMD5(value As String) As String
     Dim result As String = Encrypt(value)
 
-    With New MD5CryptoServiceProvider()
+    Using provider As New MD5CryptoServiceProvider()
       Dim highBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(result)
 
-      highBytes = .ComputeHash(highBytes)
+      highBytes = provider.ComputeHash(highBytes)
 
       Return highBytes.ToShortHex(False)
-    End With
+    End Using
   End Function
 
   ''' <summary>
@@ -487,8 +490,8 @@ Public Module StringExtensions
     ' -- Die folgenden RegEx Pattern sollen diese Syntax abdecken
     ' general-part = c_anf + char*64+  + c_end
     ' pattern for from:
-    '  "^[a-zA-Z][\w\.-]*[a-zA-Z0-9]@[a-zA-Z0-9][\w\.-]*[a-zA-Z0-9]\.[a-zA-Z][a-zA-Z\.]*[a-zA-Z]$"
-    Const exp As String = "^[a-zA-Z][\w\.-]*[a-zA-Z0-9]@[a-zA-Z0-9][\w\.-]*[a-zA-Z0-9]\.[a-zA-Z][a-zA-Z\.]*[a-zA-Z]$"
+    '  "^[a-zA-Z0-9]([\w\.+-]*[a-zA-Z0-9])?@[a-zA-Z0-9][\w\.-]*[a-zA-Z0-9]\.[a-zA-Z][a-zA-Z\.]*[a-zA-Z]$"
+    Const exp As String = "^[a-zA-Z0-9]([\w\.+-]*[a-zA-Z0-9])?@[a-zA-Z0-9][\w\.-]*[a-zA-Z0-9]\.[a-zA-Z][a-zA-Z\.]*[a-zA-Z]$"
     Dim m As Match = Regex.Match(s, exp)
     Return m.Success
   End Function
@@ -744,7 +747,7 @@ Public Module StringExtensions
   <Runtime.CompilerServices.Extension()>
   Public Function FormatEx(defaultFormat As String, tokenStart As String, tokenEnd As String, provider As IFormatProvider, format As String, arg As Object) As String
     If TypeOf arg Is Array Then
-      Return FormatEx(defaultFormat, tokenStart, tokenEnd, provider, format, DirectCast(arg, Object()))
+      Return FormatEx(defaultFormat, tokenStart, tokenEnd, provider, format, DirectCast(arg, Array).Cast(Of Object)().ToArray())
     Else
       Return FormatEx(defaultFormat, tokenStart, tokenEnd, provider, format, New Object() {arg})
     End If
@@ -753,7 +756,7 @@ Public Module StringExtensions
   <Runtime.CompilerServices.Extension()>
   Public Function FormatEx(defaultFormat As String, provider As IFormatProvider, format As String, arg As Object) As String
     If TypeOf arg Is Array Then
-      Return FormatEx(defaultFormat, provider, format, DirectCast(arg, Object()))
+      Return FormatEx(defaultFormat, provider, format, DirectCast(arg, Array).Cast(Of Object)().ToArray())
     Else
       Return FormatEx(defaultFormat, provider, format, New Object() {arg})
     End If
@@ -786,7 +789,7 @@ Public Module StringExtensions
   <Runtime.CompilerServices.Extension()>
   Public Function FormatEx(format As String, arg As Object) As String
     If TypeOf arg Is Array Then
-      Return FormatEx("", System.Threading.Thread.CurrentThread.CurrentUICulture, format, DirectCast(arg, Object()))
+      Return FormatEx("", System.Threading.Thread.CurrentThread.CurrentUICulture, format, DirectCast(arg, Array).Cast(Of Object)().ToArray())
     Else
       Return FormatEx("", System.Threading.Thread.CurrentThread.CurrentUICulture, format, New Object() {arg})
     End If

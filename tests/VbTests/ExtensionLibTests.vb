@@ -24,6 +24,12 @@ Public Class ExtensionLibTests
     Assert.Equal("Bonn / 1 @x", "@Ort> / @0:0> @@x".FormatEx("@", ">", New Dictionary(Of String, Object) From {{"Ort", "Bonn"}, {"0", 1}}))
     Assert.Equal("leer", "@Leer|leer>".FormatEx("@", ">", dict))
     Assert.Equal("Name: abc", "Name: {Name}".FormatExDataObject(New Eintrag With {.Name = "abc"}))
+    Assert.Equal("1-2", "{0}-{1}".FormatEx(New Integer() {1, 2}))
+  End Sub
+
+  <Fact>
+  Public Sub EncodeHtml_KodiertMarkupUndUmlaute()
+    Assert.Equal("&lt;b title=&quot;x&quot;&gt;&amp;&auml;&lt;/b&gt;", "<b title=""x"">&ä</b>".EncodeHtml())
   End Sub
 
   <Fact>
@@ -69,7 +75,7 @@ Public Class ExtensionLibTests
     Dim d As New DateTime(2024, 3, 5, 14, 7, 9)
     Assert.Equal("05.03.2024 14:07", d.ToDateTimeString())
     Assert.Equal("05.03.2024 14:07:09", d.ToDateTimeStringWithSeconds())
-    Assert.Equal(86400, New DateTime(1970, 1, 2).ToUnixTimestamp())
+    Assert.Equal(86400, New DateTime(1970, 1, 2, 0, 0, 0, DateTimeKind.Utc).ToUnixTimestamp())
     Assert.Throws(Of ArgumentOutOfRangeException)(Sub() DatetimeExtensions.ThrowIfOutOfSQLDateRange(New DateTime(1600, 1, 1)))
   End Sub
 
