@@ -181,11 +181,11 @@ Public Class LogItem
     End Function
 
     Public Function GetColorTelnet() As String
-        ' These are ANSI escape sequences. "1m" selects bold, "2m" selects faint, and "3xm" sets
+        ' These are ANSI escape sequences. "1m" selects bold, "0m" resets to normal, and "3xm" sets
         ' the foreground colour. Each result sets the attribute before the colour.
         Dim esc As String = Convert.ToChar(27) & "["
         Dim bold As String = esc & "1m"
-        Dim normal As String = esc & "2m"
+        Dim normal As String = esc & "0m"
         Dim red As String = esc & "31m"
         Dim green As String = esc & "32m"
         Dim yellow As String = esc & "33m"

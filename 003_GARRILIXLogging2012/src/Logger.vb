@@ -128,31 +128,52 @@ Public NotInheritable Class Logger
     End Sub
 
     Public Shared Sub Verbose(msg As String)
-        Message(msg, eLevel.Verbose)
+        Try
+            LogMessage(Assembly.GetCallingAssembly(), msg, eLevel.Verbose)
+        Catch
+        End Try
     End Sub
 
     Public Shared Sub Debug(msg As String)
-        Message(msg, eLevel.Debug)
+        Try
+            LogMessage(Assembly.GetCallingAssembly(), msg, eLevel.Debug)
+        Catch
+        End Try
     End Sub
 
     Public Shared Sub Log(msg As String)
-        Message(msg, eLevel.Log)
+        Try
+            LogMessage(Assembly.GetCallingAssembly(), msg, eLevel.Log)
+        Catch
+        End Try
     End Sub
 
     Public Shared Sub Info(msg As String)
-        Message(msg, eLevel.Info)
+        Try
+            LogMessage(Assembly.GetCallingAssembly(), msg, eLevel.Info)
+        Catch
+        End Try
     End Sub
 
     Public Shared Sub Warning(msg As String)
-        Message(msg, eLevel.Warning)
+        Try
+            LogMessage(Assembly.GetCallingAssembly(), msg, eLevel.Warning)
+        Catch
+        End Try
     End Sub
 
     Public Shared Sub Protocol(msg As String)
-        Message(msg, eLevel.Protocol)
+        Try
+            LogMessage(Assembly.GetCallingAssembly(), msg, eLevel.Protocol)
+        Catch
+        End Try
     End Sub
 
     Public Shared Sub [Error](msg As String)
-        Message(msg, eLevel.Error)
+        Try
+            LogMessage(Assembly.GetCallingAssembly(), msg, eLevel.Error)
+        Catch
+        End Try
     End Sub
 
     Public Shared Sub FunctionEntry()
@@ -214,7 +235,7 @@ Public NotInheritable Class Logger
             Dim funcName As String = GetCallerName()
             Dim callingID = li.GetCallingID(funcName)
             If format IsNot Nothing Then
-                arg = String.Format(format, args)
+                arg = If(args.Length > 0, String.Format(format, args), format)
             End If
             msg &= funcName
 

@@ -10,17 +10,16 @@ Class LoggerWorkerEventLog
     Private Shared _syncRootSingleton As New Object ' für SyncLock
 
     ''' <summary>
-    ''' The event source is registered only when _instance was Nothing on entry.
+    ''' One worker serves all modules; the event source of each calling module is registered.
     ''' </summary>
     Public Shared Function CreateInstance(ByVal modul As ModulLogger) As Logging2012.LoggerWorkerEventLog
-        ' Later calls, even for other modules, return here and register no source.
-        If _instance IsNot Nothing Then Return _instance
-
-        SyncLock _syncRootSingleton
-            If _instance Is Nothing Then
-                _instance = New LoggerWorkerEventLog
-            End If
-        End SyncLock
+        If _instance Is Nothing Then
+            SyncLock _syncRootSingleton
+                If _instance Is Nothing Then
+                    _instance = New LoggerWorkerEventLog
+                End If
+            End SyncLock
+        End If
 
         EnsureEventSourceIsThere(GetSourceName(modul.ModulNameShort))
 

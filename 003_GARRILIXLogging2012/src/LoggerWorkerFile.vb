@@ -244,7 +244,7 @@ Class LoggerWorkerFile
         ' CleanUP
         For Each f As String In Directory.GetFiles(_directoryArchiv)
             Dim fi As New FileInfo(f)
-            If fi.LastAccessTime.AddDays(_fileKeepDays) < DateTime.Now Then fi.Delete()
+            If fi.LastWriteTime.AddDays(_fileKeepDays) < DateTime.Now Then fi.Delete()
         Next
     End Sub
 

@@ -44,6 +44,7 @@ Friend Class LoggerWorkerMail
                         ._dictErrors = New Dictionary(Of String, LogItem)
 
                         If String.IsNullOrEmpty(._server) Or String.IsNullOrEmpty(._mailFrom) Or String.IsNullOrEmpty(._mailTo) Then
+                            .Dispose()
                             Throw New Exception("Maileinstellungen sind nicht vollständig hinterlegt für MAIL (nicht MailXML!)")
                         End If
                     End With
@@ -190,7 +191,7 @@ Friend Class LoggerWorkerTCP
         Dim port As Integer
         For port = Logger.Config.Loggers.TCP.PortMin To Logger.Config.Loggers.TCP.PortMax
             Try
-                _lsnr = New System.Net.Sockets.TcpListener(System.Net.IPAddress.Any, port)
+                _lsnr = New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, port)
                 _lsnr.Start()
                 Exit For
             Catch ex As Exception
@@ -234,7 +235,9 @@ Friend Class LoggerWorkerTCP
     End Sub
 
     Protected Friend Overrides Sub DoOftenTask()
-        _clients.RemoveAll(Function(x) x.KillMe)
+        SyncLock _syncLockItem
+            _clients.RemoveAll(Function(x) x.KillMe)
+        End SyncLock
     End Sub
 
     Public Function GetClientCount() As Integer
@@ -266,6 +269,9 @@ Friend Class LoggerWorkerTCP
                     cli.Dispose()
                 Next
                 If _evtStop IsNot Nothing Then
+                    ' The listener thread stops the listening socket before the event goes away.
+                    _evtStop.Set()
+                    _lsnrThread.Join()
                     _evtStop.Dispose()
                 End If
             End If
@@ -520,6 +526,7 @@ Friend Class LoggerWorkerMailXML
                         ._dictErrors = New Dictionary(Of String, LogItem)
 
                         If String.IsNullOrEmpty(._server) Or String.IsNullOrEmpty(._mailFrom) Or String.IsNullOrEmpty(._mailTo) Then
+                            .Dispose()
                             Throw New Exception("Maileinstellungen sind nicht vollständig hinterlegt für MAIL (nicht MailXML!)")
                         End If
                     End With
@@ -542,7 +549,9 @@ Friend Class LoggerWorkerMailXML
 
         DoSendMail(mess, Logger.ErrorCount > 0)
 
-        _dictErrors.Clear()
+        SyncLock _synclock
+            _dictErrors.Clear()
+        End SyncLock
         Logger.ErrorCount = 0
     End Sub
 

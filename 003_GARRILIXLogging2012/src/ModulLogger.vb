@@ -23,7 +23,7 @@ Public Class ModulLogger
     ''' Man kann aber auch einige rausnehmen. Dazu reicht es, sie dem Item
     ''' nicht bekanntzugeben.
     ''' </summary>
-    Private _loggers As List(Of LoggerBase)
+    Private _loggers As New List(Of LoggerBase)
 
 
     Friend Event OnNewEntry(i As LogItem)

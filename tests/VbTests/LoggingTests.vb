@@ -93,9 +93,14 @@ Public Class LoggingTests
       fremd.DistributeLogEntry(New LogItem With {.ModulLog = fremd, .Level = eLevel.Info, .Msg = "FremdInfo" & id})
       fremd.DistributeLogEntry(New LogItem With {.ModulLog = fremd, .Level = eLevel.Log, .Msg = "FremdLog" & id})
     End Using
+    ' Ein Modul ohne Assembly hat keine Ausgaben
+    Using ohneModul As New ModulLogger()
+      ohneModul.DistributeLogEntry(New LogItem With {.ModulLog = ohneModul, .Level = eLevel.Error, .Msg = "OhneModul" & id})
+    End Using
     ' Modul VbTests: eigener Level Warning
     Logger.Message("EigenWarnung" & id, eLevel.Warning)
     Logger.Message("EigenInfo" & id, eLevel.Info)
+    Logger.Info("HelferInfo" & id)
     Logger.Message("EigenFehler" & id, eLevel.Error)
 
     Assert.True(WarteAuf(Function() File.Exists(LogDatei) AndAlso Lesen(LogDatei).Contains("EigenFehler" & id)))
@@ -104,6 +109,7 @@ Public Class LoggingTests
     Assert.DoesNotContain("FremdLog" & id, text)
     Assert.Contains("EigenWarnung" & id, text)
     Assert.DoesNotContain("EigenInfo" & id, text)
+    Assert.DoesNotContain("HelferInfo" & id, text)
     Assert.Contains("EigenFehler" & id, Lesen(Path.Combine(Logger.AppDir, "Log", "VbTests.error.log")))
   End Sub
 
@@ -114,7 +120,7 @@ Public Class LoggingTests
     Dim alt = Path.Combine(archiv, "alt.log")
     Directory.CreateDirectory(archiv)
     File.WriteAllText(alt, "alt")
-    File.SetLastAccessTime(alt, DateTime.Now.AddDays(-3))
+    File.SetLastWriteTime(alt, DateTime.Now.AddDays(-3))
     Dim vorher = Directory.GetFiles(archiv, "VbTests_*").Length
 
     worker.OnNewEntry(New LogItem With {.Level = eLevel.Error, .Msg = New String("x"c, 70000)}, eLevel.Verbose)
@@ -144,8 +150,10 @@ Public Class LoggingTests
   Public Sub Ereignisprotokoll_ErhaeltDenEintrag()
     Dim id = Guid.NewGuid().ToString("N")
     Logger.Message("Ereignis" & id, eLevel.Warning)
-    ' Registriert wird nur die Quelle des ersten protokollierenden Moduls; je nachdem steht der Eintrag in "GARRILIX" oder einem anderen Log
-    Assert.True(WarteAuf(Function() EventLog.GetEventLogs().Any(Function(el) el.Entries.Cast(Of EventLogEntry)().Any(Function(e) e.Message.Contains("Ereignis" & id)))))
+    ' Ein weiteres Modul bekommt seine Quelle ebenfalls in "GARRILIX"
+    Dim weiteres As New ModulLogger(GetType(Assert).Assembly)
+    weiteres.DistributeLogEntry(New LogItem With {.ModulLog = weiteres, .Level = eLevel.Warning, .Msg = "Weiteres" & id})
+    Assert.True(WarteAuf(Function() New EventLog("GARRILIX").Entries.Cast(Of EventLogEntry)().Count(Function(e) e.Message.Contains(id)) = 2))
   End Sub
 
   <Fact>
