@@ -145,7 +145,7 @@ Public Class UpdateClient
                     datenstrom = client.OpenRead(url)
                 End If
 
-                Using datei As New FileStream(targetfile, FileMode.Create)
+                Using quelle = datenstrom, datei As New FileStream(targetfile, FileMode.Create)
                     datenstrom.CopyTo(datei)
                     datenstrom.Dispose()
                 End Using
@@ -192,6 +192,8 @@ Public Class UpdateClient
                 ReportProgress(changes / countChanges * 80 + 10, String.Format("Entfernen von {0}", fileToDelete.FileName))
                 Dim fullDeleteFilename = EnsureInsideFolder(_pathDownloadFiles, _pathDownloadFiles & Path.DirectorySeparatorChar & fileToDelete.FullName)
                 File.Delete(fullDeleteFilename)
+                ' A file moved on the server can no longer be copied from here; it is downloaded.
+                updateClientList.FileListUnique.Remove(fileToDelete.GetUniqueFileKey)
                 Dim di = New DirectoryInfo(Path.GetDirectoryName(fullDeleteFilename))
                 If (di.EnumerateFiles().Count = 0 AndAlso di.EnumerateDirectories().Count = 0) Then
                     ' Empty directory

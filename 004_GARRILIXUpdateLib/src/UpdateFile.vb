@@ -27,8 +27,8 @@ Public Class UpdateFile
     End Function
 
     Public Overloads Function GetHashCode(obj As UpdateFile) As Integer Implements IEqualityComparer(Of UpdateFile).GetHashCode
-        If (String.IsNullOrEmpty(FullName) Or String.IsNullOrEmpty(Hash)) Then Return 0
-        Return (Hash & FullName).GetHashCode
+        If (String.IsNullOrEmpty(obj.FullName) Or String.IsNullOrEmpty(obj.Hash)) Then Return 0
+        Return (obj.Hash & obj.FullName).GetHashCode
     End Function
 
     Public Function GetUniqueFileKey() As String

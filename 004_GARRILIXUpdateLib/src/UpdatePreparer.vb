@@ -84,17 +84,21 @@ Public Class UpdatePreparer
         Dim fileArray() As FileInfo = di.GetFiles()
         For Each f As FileInfo In fileArray
             If _encrypt Then f = EncryptFile(f)
-            Dim uf = New UpdateFile
-            Dim relName = f.FullName.Replace(_pathFrom, "")
-            uf.FullName = relName.Replace(Path.DirectorySeparatorChar, "\"c)
-            uf.Hash = Helper.GetMd5Hash(f.FullName)
-            _fileListLocal.Add(uf)
-            Dim fp = IO.Path.Combine(_pathTo, "Files", IO.Path.GetDirectoryName(relName))
-            If Not Directory.Exists(fp) Then Directory.CreateDirectory(fp)
+            Try
+                Dim uf = New UpdateFile
+                Dim relName = f.FullName.Replace(_pathFrom, "")
+                uf.FullName = relName.Replace(Path.DirectorySeparatorChar, "\"c)
+                uf.Hash = Helper.GetMd5Hash(f.FullName)
+                _fileListLocal.Add(uf)
+                Dim fp = IO.Path.Combine(_pathTo, "Files", IO.Path.GetDirectoryName(relName))
+                If Not Directory.Exists(fp) Then Directory.CreateDirectory(fp)
 
-            Dim toFullName = Path.Combine(fp, f.Name & ".gz")
-            ZipSerializer.ZipAndCopyFile(f.FullName, toFullName)
-            If _encrypt Then f.Delete()
+                Dim toFullName = Path.Combine(fp, f.Name & ".gz")
+                ZipSerializer.ZipAndCopyFile(f.FullName, toFullName)
+            Finally
+                ' The encrypted copy is temporary and leaves the source directory in any case.
+                If _encrypt Then f.Delete()
+            End Try
         Next
     End Sub
 

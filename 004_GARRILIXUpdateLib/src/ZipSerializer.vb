@@ -5,14 +5,14 @@ Public Class ZipSerializer
 
     Public Shared Sub ZipAndCopyFile(sourceFile As String, targetFile As String)
         Try
-            Dim originalFileStream = File.OpenRead(sourceFile)
-            Dim zipFileStream = File.OpenWrite(targetFile)
-            Using zipStream = New GZipStream(zipFileStream, CompressionMode.Compress, True)
-                originalFileStream.CopyTo(zipStream)
-                zipStream.Close()
+            Using originalFileStream = File.OpenRead(sourceFile), zipFileStream = File.OpenWrite(targetFile)
+                Using zipStream = New GZipStream(zipFileStream, CompressionMode.Compress, True)
+                    originalFileStream.CopyTo(zipStream)
+                    zipStream.Close()
+                End Using
+                originalFileStream.Close()
+                zipFileStream.Close()
             End Using
-            originalFileStream.Close()
-            zipFileStream.Close()
         Catch ex As Exception
             Throw
         End Try

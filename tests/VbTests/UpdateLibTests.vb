@@ -87,6 +87,13 @@ Public Class UpdateLibTests
       Assert.Equal("Antrag A, neu", Encoding.UTF8.GetString(File.ReadAllBytes(Lokal("a.txt.crypt")).Decrypt()))
       Assert.False(File.Exists(Lokal(Path.Combine("sub", "c.txt.crypt"))))
       Assert.True(File.Exists(Lokal(Path.Combine("sub", "b.txt.crypt"))))
+
+      ' Mit gleichem Inhalt in einen anderen Ordner verschoben
+      Directory.CreateDirectory(Path.Combine(_quelle, "neu"))
+      File.Move(Path.Combine(_quelle, "sub", "b.txt"), Path.Combine(_quelle, "neu", "b.txt"))
+      Vorbereiten()
+      Assert.Equal(2, client.DownloadAndSync())
+      Assert.Equal("Formular B", Encoding.UTF8.GetString(File.ReadAllBytes(Lokal(Path.Combine("neu", "b.txt.crypt"))).Decrypt()))
     Finally
       lsnr.Stop()
     End Try
