@@ -20,6 +20,12 @@ namespace GARRILIX.WebClient
     /// </summary>
     private WebRequest _lastRequest;
 
+    /// <summary>
+    /// The response that came with an HTTP error status of the most recent request; WebClient aborts
+    /// such a request, so it cannot be read again.
+    /// </summary>
+    private WebResponse _lastErrorResponse;
+
     // Holds the content type
     public string ContentType { get; set; }
 
@@ -88,7 +94,7 @@ namespace GARRILIX.WebClient
       }
 
       // A response that is not HTTP maps to HttpStatusCode.Unused.
-      return (GetWebResponse(_lastRequest) as HttpWebResponse)?.StatusCode ?? HttpStatusCode.Unused;
+      return ((_lastErrorResponse ?? GetWebResponse(_lastRequest)) as HttpWebResponse)?.StatusCode ?? HttpStatusCode.Unused;
     }
 
     public string StatusDescription()
@@ -98,7 +104,7 @@ namespace GARRILIX.WebClient
         throw new InvalidOperationException("Unable to retrieve the status text, maybe you haven't made a request yet.");
       }
 
-      return (GetWebResponse(_lastRequest) as HttpWebResponse)?.StatusDescription ?? string.Empty;
+      return ((_lastErrorResponse ?? GetWebResponse(_lastRequest)) as HttpWebResponse)?.StatusDescription ?? string.Empty;
     }
 
     public string StatusCodeAndDescription()
@@ -130,6 +136,7 @@ namespace GARRILIX.WebClient
     protected override WebRequest GetWebRequest(Uri address)
     {
       _lastRequest = base.GetWebRequest(address);
+      _lastErrorResponse = null;
 
       var httpWebRequest = _lastRequest as HttpWebRequest;
       if (httpWebRequest == null)
@@ -152,6 +159,32 @@ namespace GARRILIX.WebClient
       }
 
       return _lastRequest;
+    }
+
+    protected override WebResponse GetWebResponse(WebRequest request)
+    {
+      try
+      {
+        return base.GetWebResponse(request);
+      }
+      catch (WebException ex)
+      {
+        _lastErrorResponse = ex.Response;
+        throw;
+      }
+    }
+
+    protected override WebResponse GetWebResponse(WebRequest request, IAsyncResult result)
+    {
+      try
+      {
+        return base.GetWebResponse(request, result);
+      }
+      catch (WebException ex)
+      {
+        _lastErrorResponse = ex.Response;
+        throw;
+      }
     }
 
     private static string GetAuthHeader(NetworkCredential credential)

@@ -95,6 +95,11 @@ namespace CsTests
             {
                 Assert.Throws<WebException>(() => RestClient.Get<Anfrage>(_url + "fehlt"));
                 await Assert.ThrowsAsync<WebException>(() => RestClient.PostAsync<Anfrage>(_url + "fehlt", new Anfrage()));
+                using (var wc = new WebClientEx())
+                {
+                    Assert.Throws<WebException>(() => wc.DownloadString(_url + "fehlt"));
+                    Assert.Equal("404 Not Found", wc.StatusCodeAndDescription());
+                }
                 for (int i = 0; i < 50 && gemeldet == null; i++) await Task.Delay(100);
                 Assert.StartsWith("Fehler bei", gemeldet);
             }
