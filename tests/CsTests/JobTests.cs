@@ -216,6 +216,12 @@ namespace CsTests
                 Assert.Equal("", FensterTests.Feld(v, "Beschreibung"));
                 StartTests.Werkzeug(v, "LoadFromFile", f => DateiWaehlen(f, datei));
                 Assert.Equal("aus der Datei", FensterTests.Feld(v, "Beschreibung"));
+
+                // Eine leere Datei wird mit einer Meldung abgewiesen
+                File.WriteAllText(datei, "");
+                StartTests.Werkzeug(v, "LoadFromFile", f => Dialoge.Gesehen.Count == 1 && DateiWaehlen(f, datei));
+                Assert.Contains("konnte nicht geladen werden", Dialoge.Texte.Last());
+                Assert.Equal("aus der Datei", FensterTests.Feld(v, "Beschreibung"));
                 main.Close();
             }
             File.Delete(datei);

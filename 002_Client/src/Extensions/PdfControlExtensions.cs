@@ -56,12 +56,12 @@ namespace Client.Extensions {
             var x = 
                 xMm >= 0 // from left
                     ? MmToPdfDisplayPixels(xMm + (widthMm - actualWidth) / 2)
-                    : pwidth - MmToPdfDisplayPixels(actualWidth - xMm - (widthMm - actualWidth) / 2); // from right
+                    : pwidth - MmToPdfDisplayPixels(actualWidth - xMm + (widthMm - actualWidth) / 2); // from right
             // Both branches yield points in the page's coordinate space. A non-negative yMm is
             // subtracted from pheight, and a negative yMm is measured from zero.
             var y =
                 yMm >= 0 // from bottom
-                    ? pheight - MmToPdfDisplayPixels(yMm + actualHeight - (heightMm - actualHeight) / 2)
+                    ? pheight - MmToPdfDisplayPixels(yMm + actualHeight + (heightMm - actualHeight) / 2)
                     : MmToPdfDisplayPixels(-yMm + (heightMm - actualHeight) / 2); // from top
             cs = aux.MathHelper.Matrix_Translate(ref cs, x, y);
 

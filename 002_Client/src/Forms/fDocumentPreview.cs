@@ -116,10 +116,9 @@ namespace Client.Forms
 
                             etikettenPersonListe.AddRange(_selectedPersons);
                             var liste = etikettenPersonListe.ToArray();
-                            // One sheet more than the full sheets is counted. With 10 labels per
-                            // sheet and 11 entries (3 offset slots plus 8 persons), this gives 11
-                            // / 10 + 1 = 2.
-                            bedarf = liste.Length / _replaceHelper.EtikettenCount + 1;
+                            // The started sheets are counted. With 10 labels per sheet, 11 entries
+                            // (3 offset slots plus 8 persons) give 2 sheets and 20 entries give 2.
+                            bedarf = (liste.Length + _replaceHelper.EtikettenCount - 1) / _replaceHelper.EtikettenCount;
                             // i is the one-based sheet number handed to the replacer. With 11
                             // entries and 10 labels per sheet, the loop runs for i = 1 (start 0)
                             // and i = 2 (start 10) and stops at i = 3.
@@ -270,9 +269,17 @@ namespace Client.Forms
                         break;
                     }
 
-                    var pdfData = JsonConvert.DeserializeObject<FormularDataFile>(File.ReadAllText(ofd.FileName));
-                    // Files written for another form are rejected by comparing the stored form id.
-                    if (pdfData.FormularId != _formular.FormularId)
+                    FormularDataFile pdfData = null;
+                    try
+                    {
+                        pdfData = JsonConvert.DeserializeObject<FormularDataFile>(File.ReadAllText(ofd.FileName));
+                    }
+                    catch (JsonException)
+                    {
+                    }
+                    // Files written for another form, empty files and files that hold no form data
+                    // are rejected by comparing the stored form id.
+                    if (pdfData?.FormularId != _formular.FormularId)
                     {
                         this.ShowMessageBox("Die ausgewählte Formulardaten-Datei konnte nicht geladen werden!",
                             "Die Datei wurde nicht für das gerade geöffnete Formular erstellt. Bitte wählen Sie eine andere Formulardaten-Datei aus.", Constants.Caption,
@@ -606,9 +613,9 @@ namespace Client.Forms
             {
                 if (_replaceHelper.IsEtikettenMode)
                 {
-                    // With more persons than labels per sheet, or more than one person outside
-                    // label mode, the counter field shows a placeholder instead of a number.
-                    _replaceHelper.ZaehlerWert = _selectedPersons?.Count() > _replaceHelper.EtikettenCount
+                    // With more persons plus offset than labels per sheet, or more than one person
+                    // outside label mode, the counter field shows a placeholder instead of a number.
+                    _replaceHelper.ZaehlerWert = _selectedPersons?.Count() + _offset > _replaceHelper.EtikettenCount
                         ? "***Mehrfachauswahl***"
                         : _db.GetFormularZaehler(_mandantId, _formular.FormularId).ToString();
                 }

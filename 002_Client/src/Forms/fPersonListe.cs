@@ -224,14 +224,10 @@ namespace Client.Forms
 
         void UpdateControls()
         {
-            Tasks.Task.Run(() =>
-            {
-                // Grid befüllen
-                this.ugPersons.DataSource = _personsList;
-                this.ugPersons.SelectActivateFirstRow();
-            });
+            // Grid befüllen
+            this.ugPersons.DataSource = _personsList;
+            this.ugPersons.SelectActivateFirstRow();
             // Formular aktualisieren
-            Thread.Sleep(500);
             switch (_mode)
             {
                 case PersonListeMode.Schueler:

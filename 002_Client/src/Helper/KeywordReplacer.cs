@@ -70,7 +70,7 @@ namespace Client.Helper
         /// <summary>
         /// Matcht Zeichenfolgen der Form "$Etiketten.Anzahl:$(GR.Name$Anrede$)_3" oder "$Etiketten.Anzahl:$(StSchueler.FullName$)_1".
         /// </summary>
-        private static readonly Regex EtikettenEntryRegex = new Regex(@"\$\((?<etikettentext>.+)\$\)_(?<index>\d+)", RegexOptions.Compiled);
+        private static readonly Regex EtikettenEntryRegex = new Regex(@"\$\((?<etikettentext>.+?)\$\)_(?<index>\d+)", RegexOptions.Compiled);
 
         private static readonly Regex ZaehlerKeyRegex = new Regex(@"\$System\.ZaehlerSchluessel@\{(?<key>.*)@}", RegexOptions.Compiled | RegexOptions.IgnoreCase);
 

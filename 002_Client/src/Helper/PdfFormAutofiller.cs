@@ -124,6 +124,7 @@ namespace Client.Helper {
             _pdfControl.Controls.Remove(_suggestionsListBox);
             _suggestionsListBox.MouseClick -= SuggestionsListBoxOnMouseClick;
             _suggestionsListBox.Dispose();
+            _suggestionsListBox.Font.Dispose();
             _suggestionsListBox = null;
         }
 
@@ -134,6 +135,8 @@ namespace Client.Helper {
             
             var rectangle = textEditor.EditCtl.Obj.Rect;
 
+            _suggestionsListBox.Size = new Size(rectangle.right - rectangle.left, _suggestionsListBox.PreferredHeight);
+
             // The list goes 5 px below the edit box if it fits in the control, otherwise 5 px
             // above it. Example: bottom 400, height 100, client height 480 gives 505, which does
             // not fit, so top = rect.top - 105.
@@ -141,15 +144,14 @@ namespace Client.Helper {
                 ? rectangle.bottom + 5
                 : rectangle.top - 5 - _suggestionsListBox.Height;
 
-            _suggestionsListBox.Size = new Size(rectangle.right - rectangle.left, _suggestionsListBox.PreferredHeight);
             _suggestionsListBox.Location = new Point(rectangle.left, top);
 
             // 50 ms later, the parent area under the list is repainted on the UI thread through
-            // Invoke. The null check covers a list removed in the meantime.
+            // Invoke. The null check there covers a list removed in the meantime.
             Task.Run(() => {
                 Thread.Sleep(50);
-                _suggestionsListBox?.Invoke(new Action(() => {
-                    _suggestionsListBox.Parent.Invalidate(new Rectangle(_suggestionsListBox.Location, _suggestionsListBox.Size), true);
+                _pdfControl.Invoke(new Action(() => {
+                    _suggestionsListBox?.Parent.Invalidate(new Rectangle(_suggestionsListBox.Location, _suggestionsListBox.Size), true);
                 }));
             });
         }
@@ -323,13 +325,14 @@ namespace Client.Helper {
                     _form.SizeChanged -= Form_SizeChanged;
                 }
 
-                // Editor events are released only if the autofiller is still active.
+                // Editor events are switched off only if the autofiller is still active; the edit
+                // object and the event handler are released in any case.
+                DeregisterEditObj();
                 if (_isactive) {
-                    DeregisterEditObj();
                     this.SetActive(false);
-
-                    _pdfControl.OnEvent -= PdfControlOnOnEvent;
                 }
+
+                _pdfControl.OnEvent -= PdfControlOnOnEvent;
             }
         }
     }
