@@ -40,8 +40,6 @@ Public Class ModulLogger
     ''' </summary>
     ''' <param name="modul"></param>
     Public Sub New(ByVal modul As Assembly)
-        _loggers = New List(Of LoggerBase)
-
         'Passed Module Assembly
         _modul = modul
         'Get Short Name

@@ -146,8 +146,7 @@ Public Class UpdateClient
                 End If
 
                 Using quelle = datenstrom, datei As New FileStream(targetfile, FileMode.Create)
-                    datenstrom.CopyTo(datei)
-                    datenstrom.Dispose()
+                    quelle.CopyTo(datei)
                 End Using
             End Using
             Logger.Message(String.Format("  Download {0} beendet", fullFileName), Logging2012.eLevel.Verbose)

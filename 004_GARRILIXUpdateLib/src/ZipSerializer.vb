@@ -10,8 +10,6 @@ Public Class ZipSerializer
                     originalFileStream.CopyTo(zipStream)
                     zipStream.Close()
                 End Using
-                originalFileStream.Close()
-                zipFileStream.Close()
             End Using
         Catch ex As Exception
             Throw
