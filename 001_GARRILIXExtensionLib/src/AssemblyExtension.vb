@@ -34,8 +34,7 @@ Public Module AssemblyExtension
 
         Dim tz = If(target, TimeZoneInfo.Local)
 
-        Dim result = TimeZoneInfo.ConvertTimeFromUtc(dt, tz)
-        Return result
+        Return TimeZoneInfo.ConvertTimeFromUtc(dt, tz)
     End Function
 
 End Module

@@ -90,7 +90,7 @@ Public Module ByteArrayExtensions
     <System.Runtime.CompilerServices.Extension()> _
     Public Function Hexdump(buffer() As Byte) As String
         Dim i As Int32
-        Dim b As Int32
+        Dim limit As Int32
         Dim sb As New System.Text.StringBuilder()
 
         sb.AppendLine()
@@ -98,15 +98,15 @@ Public Module ByteArrayExtensions
         'doch mal einen Sanity-Check wagen
         sb.AppendLine("[0x" & buffer.Length.ToString("X8") & " (" & buffer.Length & ")] {")
 
-        b = Math.Min(buffer.Length, &HFFFF)
+        limit = Math.Min(buffer.Length, &HFFFF)
 
-        For j As Int32 = 0 To b - 1 Step 16
+        For j As Int32 = 0 To limit - 1 Step 16
             'Offset
             sb.AppendFormat("  {0:X4}  ", j)
 
             For i = 0 To 7
                 Dim p As Int32 = j + i
-                If Not (p >= b) Then
+                If Not (p >= limit) Then
                     sb.AppendFormat("{0:X2} ", buffer(p))
                 Else
                     sb.Append("   ")
@@ -117,7 +117,7 @@ Public Module ByteArrayExtensions
 
             For i = 0 To 7
                 Dim p As Int32 = j + i + 8
-                If Not (p >= b) Then
+                If Not (p >= limit) Then
                     sb.AppendFormat("{0:X2} ", buffer(p))
                 Else
                     sb.Append("   ")
@@ -128,7 +128,7 @@ Public Module ByteArrayExtensions
 
             For i = 0 To 7
                 Dim p As Int32 = j + i
-                If Not (p >= b) Then
+                If Not (p >= limit) Then
                     sb.AppendFormat("{0}", ToHexChar(buffer(p)))
                 Else
                     sb.Append(" ")
@@ -139,7 +139,7 @@ Public Module ByteArrayExtensions
 
             For i = 0 To 7
                 Dim p As Int32 = j + i + 8
-                If Not (p >= b) Then
+                If Not (p >= limit) Then
                     sb.AppendFormat("{0}", ToHexChar(buffer(p)))
                 Else
                     sb.Append(" ")

@@ -25,7 +25,7 @@ Public Class CollectionExtensions
 
     Private Shared Function FillDataRow(Of T)(dataRow As DataRow, item As T, properties As PropertyInfo()) As DataRow
         For Each info As PropertyInfo In properties
-            If Not dataRow.Table.Columns.Contains(info.Name.ToString()) Then
+            If Not dataRow.Table.Columns.Contains(info.Name) Then
                 Continue For
             End If
 
@@ -38,9 +38,9 @@ Public Class CollectionExtensions
             End Try
 
             If val Is Nothing OrElse val Is DBNull.Value Then
-                dataRow(info.Name.ToString()) = DBNull.Value
+                dataRow(info.Name) = DBNull.Value
             Else
-                dataRow(info.Name.ToString()) = val
+                dataRow(info.Name) = val
             End If
         Next
 

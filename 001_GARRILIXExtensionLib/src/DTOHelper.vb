@@ -37,12 +37,12 @@ Public Class DTOHelper
                 Else
                     ' Convert the Non Null Value to Nullable
                     ' and then set it.
-                    PropertyInfo.SetValue(row, DirectCast(Convert.ChangeType(newValue, Nullable.GetUnderlyingType(PropertyInfo.PropertyType)), Object), Nothing)
+                    PropertyInfo.SetValue(row, Convert.ChangeType(newValue, Nullable.GetUnderlyingType(PropertyInfo.PropertyType)), Nothing)
                 End If
             Else
                 ' Here Nothing into a value-type property throws InvalidCastException, and
                 ' unconvertible text such as "abc" into Integer throws FormatException.
-                PropertyInfo.SetValue(row, DirectCast(Convert.ChangeType(newValue, PropertyInfo.PropertyType), Object), Nothing)
+                PropertyInfo.SetValue(row, Convert.ChangeType(newValue, PropertyInfo.PropertyType), Nothing)
             End If
         End If
     End Sub

@@ -74,7 +74,7 @@ Public Module DataSetExtensions
             Dim columnsInError = dr.GetColumnsInError()
 
             For Each column As DataColumn In columnsInError
-                builder.Append(Convert.ToChar(9))
+                builder.Append(ControlChars.Tab)
                 builder.Append(column.ColumnName)
                 builder.Append(": ")
                 builder.Append(dr.GetColumnError(column))
@@ -128,16 +128,16 @@ Public Module DataSetExtensions
 
         Dim properties As PropertyInfo() = GetType(T).GetProperties()
         For Each info As PropertyInfo In properties
-            If Not dataRow.Table.Columns.Contains(info.Name.ToString()) Then
+            If Not dataRow.Table.Columns.Contains(info.Name) Then
                 Continue For
             End If
 
             Dim val = info.GetValue(daten, Nothing)
 
             If val Is Nothing Then
-                dataRow(info.Name.ToString()) = DBNull.Value
+                dataRow(info.Name) = DBNull.Value
             Else
-                dataRow(info.Name.ToString()) = val
+                dataRow(info.Name) = val
             End If
         Next
 

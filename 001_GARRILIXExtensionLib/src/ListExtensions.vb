@@ -55,7 +55,7 @@ Public Module ListExtensions
                 ' A merge item whose key value is Nothing makes TryGetValue throw
                 ' ArgumentNullException. A key repeated in listToMerge misses on its second
                 ' occurrence, because the first removed it, and is appended as a new item.
-                Dim itemFound As Boolean = keyToItem.TryGetValue(GetListKeyValue(keyProperty, listItem), target)
+                Dim itemFound As Boolean = keyToItem.TryGetValue(keyValue, target)
                 If itemFound Then
                     ' Properties are copied onto the existing object, so its reference stays the
                     ' same.

@@ -37,8 +37,6 @@ Public Module StringExtensions
       Return String.Empty
     ElseIf startIndex >= value.Length Then
       Return String.Empty
-    ElseIf length = 0 Then
-      Return String.Empty
     ElseIf length > 0 Then
       If (startIndex + length) > value.Length Then length = value.Length - startIndex
       Return value.Substring(startIndex, length)
@@ -272,8 +270,8 @@ Public Module StringExtensions
   ''' Es werden UTF8-Zeichen unterstützt.
   ''' </remarks>
   <Runtime.CompilerServices.Extension()> Public Function ToBase64(plainText As String) As String
-    Dim planeBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(plainText)
-    Return Convert.ToBase64String(planeBytes)
+    Dim plainBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(plainText)
+    Return Convert.ToBase64String(plainBytes)
   End Function
 
   ''' <summary>
