@@ -218,18 +218,18 @@ Public NotInheritable Class Logger
         End Try
     End Sub
 
-    Private Shared Sub LogMessage(ass As Assembly, msg As String, level As eLevel)
-        Dim li As LogItem = CreateLogItem(ass, msg, level)
+    Private Shared Sub LogMessage(callingModule As Assembly, msg As String, level As eLevel)
+        Dim li As LogItem = CreateLogItem(callingModule, msg, level)
         AddLogItem(li)
     End Sub
 
-    Private Shared Sub LogEntryExit(ass As Assembly, isEntry As Boolean, format As String, limitWarningMilliSec As Integer,
+    Private Shared Sub LogEntryExit(callingModule As Assembly, isEntry As Boolean, format As String, limitWarningMilliSec As Integer,
                                     limitErrorMilliSec As Integer, ParamArray args() As Object)
 
         ' Entry lines start with ">" and exit lines with "<". They log at Log level unless a time
         ' limit is exceeded.
         Dim msg As String = If(isEntry, ">", "<")
-        Dim li As LogItem = CreateLogItem(ass, msg, eLevel.Log)
+        Dim li As LogItem = CreateLogItem(callingModule, msg, eLevel.Log)
         If li IsNot Nothing Then
             Dim arg As String = String.Empty
             Dim funcName As String = GetCallerName()
@@ -265,7 +265,7 @@ Public NotInheritable Class Logger
                     msg &= String.Format(" [{0:0}ms{1}]", elapsedTime, flag)
                 Else
                     ' This is reached when no start time is recorded under this calling ID.
-                    msg &= String.Format(" [?ms]")
+                    msg &= " [?ms]"
                 End If
             End If
             li.Msg = msg

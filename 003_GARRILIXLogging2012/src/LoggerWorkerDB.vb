@@ -39,7 +39,6 @@ Class LoggerWorkerDB
         _synclockQueue = New Object
         _synclockDBAccess = New Object
         _itemsForDB = New Queue(Of LogItem)
-        _dbConn = Logger.Config.Loggers.DB.Connect
         ' The configured value is first looked up as the name of a connectionStrings entry. If
         ' no entry has that name, the value itself is used as the connection string.
         If Configuration.ConfigurationManager.ConnectionStrings.Item(Logger.Config.Loggers.DB.Connect) Is Nothing Then
@@ -238,8 +237,6 @@ Class LoggerWorkerDB
         If length = 0 Then Return String.Empty
         ' Startindex größer als value -> nothing
         If startIndex >= value.Length Then Return String.Empty
-        ' Null länge, kein text
-        If length = 0 Then Return String.Empty
 
         ' Positive länge, von links nach rechts
         If length > 0 Then

@@ -122,7 +122,7 @@ Class LoggerWorkerFile
         End Try
     End Sub
 
-    Private Sub DumpErrorLog(ByVal i As LogItem)
+    Private Sub DumpErrorLog(ByVal item As LogItem)
         ' Pending items are flushed first so the dump follows them in the file.
         DoFlushLog(_itemsForLogFile, _actualLevel)
 
@@ -130,18 +130,18 @@ Class LoggerWorkerFile
             SyncLock _syncLock
                 _itemsForErrorDump.Insert(0, New LogItem() With {
                                       .Level = eLevel.Protocol,
-                                      .ModulLog = i.ModulLog,
+                                      .ModulLog = item.ModulLog,
                                       .Msg = LogDumpBorder & "Start Logdump " & LogDumpBorder})
                 _itemsForErrorDump.Add(New LogItem() With {
                                        .Level = eLevel.Protocol,
-                                       .ModulLog = i.ModulLog,
+                                       .ModulLog = item.ModulLog,
                                        .Msg = LogDumpBorder & "End Logdump " & LogDumpBorder})
             End SyncLock
             ' DoFlushLog clears the buffer after writing it.
             DoFlushLog(_itemsForErrorDump, eLevel.Debug)
         End If
 
-        WriteErrorLogItem(i)
+        WriteErrorLogItem(item)
 
         ' After an error the default level is restored and the timer for the next lowering
         ' starts again.
@@ -259,8 +259,8 @@ Class LoggerWorkerFile
         MyBase.Dispose(disposing)
     End Sub
 
-    Private Function GetLogDir(ByVal p1 As String) As String
-        Dim s As String = Logger.Config.Loggers.File.Dir
+    Private Function GetLogDir(ByVal dir As String) As String
+        Dim s As String = dir
         ' An empty value or "." becomes "Log". A relative path is taken under AppDir, while
         ' Path.Combine keeps an absolute one as it is.
         If String.IsNullOrEmpty(s) OrElse s = "." Then s = "Log"

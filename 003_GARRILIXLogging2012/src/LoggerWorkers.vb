@@ -132,15 +132,11 @@ Friend Class LoggerWorkerMail
     Protected Sub DoSendMail(message As String, isError As Boolean)
         'Nachricht per Mail senden
 
-        Dim att As Attachment = Nothing
         Dim msg As New MailMessage()
 
         Try
-            Dim subj As String = GetSubject(isError)
-
-            msg = New MailMessage
             msg.IsBodyHtml = False
-            msg.Subject = subj
+            msg.Subject = GetSubject(isError)
             msg.Body = message
             msg.From = New MailAddress(_mailFrom)
             msg.To.Add(New MailAddress(_mailTo))
@@ -159,7 +155,6 @@ Friend Class LoggerWorkerMail
         Catch
         Finally
             Try
-                If att IsNot Nothing Then att.Dispose()
                 If msg IsNot Nothing Then msg.Dispose()
             Catch
             End Try
@@ -440,7 +435,7 @@ Friend Class SharedMemory
     Const MAX_PROCESSES As Integer = 250
     Const MAX_LEN As Integer = 255
     Private Shared _file As MemoryMappedFile
-    Private Shared _synlock As New Object()
+    Private Shared _syncLock As New Object()
 
     Public Shared Sub RegisterNewLogger(port As Integer)
         'Name of first instance whose name is not already taken
@@ -469,7 +464,7 @@ Friend Class SharedMemory
 
             Dim bytes(MAX_LEN) As Byte
             Dim str As New Text.StringBuilder
-            SyncLock _synlock
+            SyncLock _syncLock
                 For i As Integer = 1 To MAX_PROCESSES
                     Try
                         Using file As MemoryMappedFile = MemoryMappedFile.OpenExisting("MemoryFile$" & i.ToString, System.IO.MemoryMappedFiles.MemoryMappedFileRights.FullControl)
