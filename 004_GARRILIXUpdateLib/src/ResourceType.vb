@@ -1,4 +1,4 @@
-#Region "ENUM für WebClient_Proxy"
+#Region "ENUM für NetworkConnection"
 Public Enum ResourceType
 
     Any = &H0

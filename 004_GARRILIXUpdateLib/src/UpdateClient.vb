@@ -4,7 +4,6 @@ Imports System.Net
 Imports System.Security.Cryptography
 Imports System.Web
 Imports GARRILIX.Logging2012
-Imports GARRILIX.ExtensionLib.UpdateLibraryExtensions
 
 Public Class UpdateClient
     Implements IDisposable
@@ -69,7 +68,7 @@ Public Class UpdateClient
             GenerateLocalFileList(localFileList)
             ReportProgress(10, "Versionsdatei aktualisieren...")
             Dim updateFileList = Path.Combine(_pathDownloadRoot, "UpdateFileList.xml")
-            Logger.Message("Downloading Filelist UpdateFileList.xml", Logging2012.eLevel.info)
+            Logger.Message("Downloading Filelist UpdateFileList.xml", Logging2012.eLevel.Info)
             DownloadFileViaHTTP(_pathDownloadRoot, ".", "UpdateFileList.xml")
             Dim changedFiles = SyncFiles(localFileList, updateFileList)
             ' Lokale Dateiversion auf aktuellen Stand bringen.
@@ -94,7 +93,7 @@ Public Class UpdateClient
                 Logger.Message("Konfigurationsdatei {0} nicht gefunden", Logging2012.eLevel.Verbose, "Config.txt")
             End Try
         Catch ex As Exception
-            Logger.Message("Config-File konnte nicht geladen werden", Logging2012.eLevel.info)
+            Logger.Message("Config-File konnte nicht geladen werden", Logging2012.eLevel.Info)
         End Try
     End Sub
 
@@ -134,7 +133,7 @@ Public Class UpdateClient
                 If Not Directory.Exists(Path.GetDirectoryName(targetfile)) Then Directory.CreateDirectory(Path.GetDirectoryName(targetfile))
                 url = _httpURL & url4server & serverfile
 
-                Logger.Message("Download File via HTTP {0}.", Logging2012.eLevel.info, url)
+                Logger.Message("Download File via HTTP {0}.", Logging2012.eLevel.Info, url)
                 SetWebClientProxySettings(client, _useSystemProxy, _proxyAddress, _proxyPort, _useProxyStandardAuthorization, _proxyUser, _proxyPassword)
                 client.Credentials = New NetworkCredential(_httpUser, _httpPass)
 
@@ -210,7 +209,7 @@ Public Class UpdateClient
                     If Not Directory.Exists(Path.GetDirectoryName(fullTargetFileName)) Then Directory.CreateDirectory(Path.GetDirectoryName(fullTargetFileName))
                     File.Copy(EnsureInsideFolder(_pathDownloadFiles, _pathDownloadFiles & Path.DirectorySeparatorChar & updateClientList.FileListUnique(uniqueFileKey)), fullTargetFileName)
                 Else
-                    Logger.Message("Downloading " & fileToUpdate.FullName, Logging2012.eLevel.verbose)
+                    Logger.Message("Downloading " & fileToUpdate.FullName, Logging2012.eLevel.Verbose)
                     DownloadFileViaHTTP(_pathDownloadFiles, "Files", fileToUpdate.FullName, True)
                     updateClientList.FileListUnique.Add(uniqueFileKey, fileToUpdate.FullName)
                 End If

@@ -44,7 +44,7 @@ Public Class UpdatePreparer
         CopyLogDir = True
     End Sub
 
-    Public Sub PrepareDataForUdate()
+    Public Sub PrepareDataForUpdate()
         Console.WriteLine("=== Start")
         ' Begin
         Dim sw = New Stopwatch

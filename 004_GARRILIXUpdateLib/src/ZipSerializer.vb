@@ -8,7 +8,6 @@ Public Class ZipSerializer
             Using originalFileStream = File.OpenRead(sourceFile), zipFileStream = File.OpenWrite(targetFile)
                 Using zipStream = New GZipStream(zipFileStream, CompressionMode.Compress, True)
                     originalFileStream.CopyTo(zipStream)
-                    zipStream.Close()
                 End Using
             End Using
         Catch ex As Exception

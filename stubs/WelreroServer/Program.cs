@@ -51,7 +51,7 @@ namespace WelreroServer
             foreach (var datei in Directory.GetFiles(Path.Combine(_datenOrdner, "forms")))
                 File.Copy(datei, Path.Combine(quelle, Path.GetFileName(datei)));
             using (var preparer = new UpdatePreparer(quelle, _baum, "FormulareBau", "", "", true))
-                preparer.PrepareDataForUdate();
+                preparer.PrepareDataForUpdate();
         }
 
         private static void Bearbeiten(HttpListenerContext ctx)

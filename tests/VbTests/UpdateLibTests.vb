@@ -53,7 +53,7 @@ Public Class UpdateLibTests
 
   Private Sub Vorbereiten()
     Using p As New UpdatePreparer(_quelle, _server, "FormulareBau", "", "", True)
-      p.PrepareDataForUdate()
+      p.PrepareDataForUpdate()
     End Using
   End Sub
 
