@@ -3,7 +3,6 @@ using System.Net;
 using System.Text;
 using System.Threading.Tasks;
 using Newtonsoft.Json;
-using Newtonsoft.Json.Converters;
 using GARRILIX.Logging2012;
 
 
@@ -15,7 +14,7 @@ namespace GARRILIX.WebClient
 	/// </summary>
 	public class RestClient
 	{
-    #region help methods
+    #region proxy settings
 
     /// <summary>
     /// Process-wide proxy configuration read by every request; until SetProxySettings runs, all
@@ -125,7 +124,7 @@ namespace GARRILIX.WebClient
       {
         // Credentials go out as a preemptive Basic Authorization header built in the constructor,
         // not through a server challenge.
-        using (var wc = new WebClientEx("application/json", new NetworkCredential(userName, password)))
+        using (var wc = new WebClientEx(WebClientEx.ContentType_ApplicationJson, new NetworkCredential(userName, password)))
         {
           wc.SetProxySettings(_useSystemProxy, _proxyAddress, _proxyPort, _useProxyStandardAuthorization, _proxyUser, _proxyPassword);
 
@@ -170,7 +169,7 @@ namespace GARRILIX.WebClient
 
           // ContentType must be set before the upload, because GetWebRequest copies it onto the
           // request when the request is created.
-          wc.ContentType = "application/json";
+          wc.ContentType = WebClientEx.ContentType_ApplicationJson;
 
           string jsonRequestBody = JsonConvert.SerializeObject(objRequest);
           // UploadData with no method argument sends a POST.
@@ -205,7 +204,7 @@ namespace GARRILIX.WebClient
       {
         // The credential constructor already sets application/json, so no explicit ContentType
         // assignment is needed here.
-        using (var wc = new WebClientEx("application/json", new NetworkCredential(userName, password)))
+        using (var wc = new WebClientEx(WebClientEx.ContentType_ApplicationJson, new NetworkCredential(userName, password)))
         {
           wc.SetProxySettings(_useSystemProxy, _proxyAddress, _proxyPort, _useProxyStandardAuthorization, _proxyUser, _proxyPassword);
 
@@ -243,7 +242,7 @@ namespace GARRILIX.WebClient
         {
           wc.SetProxySettings(_useSystemProxy, _proxyAddress, _proxyPort, _useProxyStandardAuthorization, _proxyUser, _proxyPassword);
 
-          wc.ContentType = "application/json";
+          wc.ContentType = WebClientEx.ContentType_ApplicationJson;
 
           string jsonRequestBody = JsonConvert.SerializeObject(objRequest);
           var answer = await wc.UploadDataTaskAsync(url, Encoding.UTF8.GetBytes(jsonRequestBody));
@@ -271,7 +270,7 @@ namespace GARRILIX.WebClient
         {
           wc.SetProxySettings(_useSystemProxy, _proxyAddress, _proxyPort, _useProxyStandardAuthorization, _proxyUser, _proxyPassword);
 
-          wc.ContentType = "application/json";
+          wc.ContentType = WebClientEx.ContentType_ApplicationJson;
 
           // TypeNameHandling.All adds a $type property to each object, which only works if the
           // receiver reads the same type names.
@@ -280,10 +279,9 @@ namespace GARRILIX.WebClient
             TypeNameHandling = TypeNameHandling.All
           };
 
-          var jsonToSerialize = Newtonsoft.Json.JsonConvert.SerializeObject(objRequest, serializerSettings);
+          var jsonToSerialize = JsonConvert.SerializeObject(objRequest, serializerSettings);
           // The response body is ignored; only a failed request surfaces, as an exception.
           await wc.UploadDataTaskAsync(url, Encoding.UTF8.GetBytes(jsonToSerialize));
-          return;
         }
       }
       catch (Exception ex)
@@ -302,14 +300,13 @@ namespace GARRILIX.WebClient
         {
           wc.SetProxySettings(_useSystemProxy, _proxyAddress, _proxyPort, _useProxyStandardAuthorization, _proxyUser, _proxyPassword);
 
-          wc.ContentType = "application/json";
+          wc.ContentType = WebClientEx.ContentType_ApplicationJson;
           // The body is encoded by hand on the next lines, so this setting does not change the
           // bytes sent.
           wc.Encoding = Encoding.UTF8;
 
           string jsonRequestBody = JsonConvert.SerializeObject(objRequest);
           await wc.UploadDataTaskAsync(url, Encoding.UTF8.GetBytes(jsonRequestBody));
-          return;
         }
       }
       catch (Exception ex)
@@ -323,7 +320,7 @@ namespace GARRILIX.WebClient
     {
       try
       {
-        using (var wc = new WebClientEx("application/json", new NetworkCredential(userName, password)))
+        using (var wc = new WebClientEx(WebClientEx.ContentType_ApplicationJson, new NetworkCredential(userName, password)))
         {
           wc.SetProxySettings(_useSystemProxy, _proxyAddress, _proxyPort, _useProxyStandardAuthorization, _proxyUser, _proxyPassword);
 
@@ -331,7 +328,6 @@ namespace GARRILIX.WebClient
 
           string jsonRequestBody = JsonConvert.SerializeObject(objRequest);
           await wc.UploadDataTaskAsync(url, Encoding.UTF8.GetBytes(jsonRequestBody));
-          return;
         }
       }
       catch (Exception ex)
@@ -356,7 +352,7 @@ namespace GARRILIX.WebClient
         {
           wc.SetProxySettings(_useSystemProxy, _proxyAddress, _proxyPort, _useProxyStandardAuthorization, _proxyUser, _proxyPassword);
 
-          wc.ContentType = "application/xml";
+          wc.ContentType = WebClientEx.ContentType_ApplicationXml;
           var answer = wc.UploadData(url, Encoding.UTF8.GetBytes(body));
 
           return Encoding.UTF8.GetString(answer);
