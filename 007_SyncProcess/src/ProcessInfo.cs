@@ -1,7 +1,6 @@
 using System;
 using System.IO;
 using System.IO.MemoryMappedFiles;
-using System.Runtime.CompilerServices;
 using System.Security.AccessControl;
 using System.Security.Principal;
 using System.Threading;
@@ -23,8 +22,6 @@ namespace SyncProcess
         readonly bool _mfileOpen = false;
         readonly MemoryMappedFile _mfile;
         readonly Mutex _mutex;
-
-        #region IDisposable Support
 
         private bool _disposedValue;
 
@@ -55,7 +52,7 @@ namespace SyncProcess
 
                     // The mutex is created unowned, so the server has to wait on it like any other
                     // caller.
-                    _mutex = new Mutex(false, memFileName + "_Mutex", out bool bla, mutSec);
+                    _mutex = new Mutex(false, memFileName + "_Mutex", out bool createdNew, mutSec);
                 }
 
                 this._mfileOpen = true;
@@ -167,10 +164,10 @@ namespace SyncProcess
                 return;
             }
 
-            ProcInfo pinfo = GetInformation();
+            ProcInfo procInfo = GetInformation();
 
-            pinfo.ClientInstancesRunning--; //decrement client counter
-            SetInformation(pinfo);
+            procInfo.ClientInstancesRunning--; //decrement client counter
+            SetInformation(procInfo);
             this._mutex.ReleaseMutex();
         }
 
@@ -186,14 +183,14 @@ namespace SyncProcess
 
         private ProcInfo GetInformation()
         {
-            ProcInfo pi = new ProcInfo();
+            ProcInfo procInfo = new ProcInfo();
 
             using (MemoryMappedViewAccessor accessor = this._mfile.CreateViewAccessor())
             {
                 try
                 {
-                    pi.Updating = accessor.ReadBoolean(0);
-                    pi.ClientInstancesRunning = accessor.ReadInt32(1);
+                    procInfo.Updating = accessor.ReadBoolean(0);
+                    procInfo.ClientInstancesRunning = accessor.ReadInt32(1);
                 }
                 catch
                 {
@@ -201,17 +198,19 @@ namespace SyncProcess
                 }
             }
 
-            return pi;
+            return procInfo;
         }
 
-        private void SetInformation(ProcInfo pinfo)
+        private void SetInformation(ProcInfo procInfo)
         {
             using (MemoryMappedViewAccessor accessor = this._mfile.CreateViewAccessor())
             {
-                accessor.Write(0, pinfo.Updating);
-                accessor.Write(1, pinfo.ClientInstancesRunning);
+                accessor.Write(0, procInfo.Updating);
+                accessor.Write(1, procInfo.ClientInstancesRunning);
             }
         }
+
+        #region IDisposable Support
 
         protected virtual void Dispose(bool disposing)
         {
