@@ -154,9 +154,8 @@ namespace Client.Forms
 
                             // After the loop the preview goes back to the multi-selection
                             // placeholders instead of keeping the last sheet's data.
-                            var replaceDict2 = _replaceHelper.ReplacePersonKeywordsEtiketten(_personType,
-                                GetDefaultEtikettenPersonListe(), "***mehrere***", null, false);
-                            axPdfEdit.SetFieldContentsDictionary(replaceDict2);
+                            axPdfEdit.SetFieldContentsDictionary(_replaceHelper.ReplacePersonKeywordsEtiketten(_personType,
+                                GetDefaultEtikettenPersonListe(), "***mehrere***", null, false));
                         }
                         else
                         {
@@ -188,9 +187,8 @@ namespace Client.Forms
 
                             // After the loop the preview shows the default person again instead of
                             // the last printed one.
-                            var replaceDict3 =
-                                _replaceHelper.ReplacePersonKeywords(_personType, GetDefaultPerson(), null, false);
-                            axPdfEdit.SetFieldContentsDictionary(replaceDict3);
+                            axPdfEdit.SetFieldContentsDictionary(
+                                _replaceHelper.ReplacePersonKeywords(_personType, GetDefaultPerson(), null, false));
                         }
                     }
                     else

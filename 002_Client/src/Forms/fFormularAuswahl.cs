@@ -127,11 +127,11 @@ namespace Client.Forms
                 // fSchuelerAuswahl.
                 if (SelectedFormular.SchulFormularTypId.Equals((int)FormularType.Lehrer))
                 {
-                    using (var fSchuelerfLehrerAuswahl = new fLehrerAuswahl(_db))
+                    using (var fLehrerAuswahl = new fLehrerAuswahl(_db))
                     {
-                        if (fSchuelerfLehrerAuswahl.ShowDialog() == Winforms.DialogResult.OK)
+                        if (fLehrerAuswahl.ShowDialog() == Winforms.DialogResult.OK)
                         {
-                            _selectedPersons = fSchuelerfLehrerAuswahl.SelectedLehrers;
+                            _selectedPersons = fLehrerAuswahl.SelectedLehrers;
 
                             OpenFormular(SelectedFormular, _selectedPersons);
 

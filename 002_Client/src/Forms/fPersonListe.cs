@@ -58,7 +58,7 @@ namespace Client.Forms
             // simply becomes the list.
             var result = TaskDialogResult.Yes;
 
-            var dataExits = _personsList.Any();
+            var dataExists = _personsList.Any();
             var topic = string.Empty;
             var caption = string.Empty;
             var replace = string.Empty;
@@ -98,7 +98,7 @@ namespace Client.Forms
                     person = Helper.Person.Lehrer;
                     break;
             }
-            if (dataExits)
+            if (dataExists)
             {
                 using (var dialog = new TaskDialog
                 {

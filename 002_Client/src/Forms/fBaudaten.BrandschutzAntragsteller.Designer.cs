@@ -3,7 +3,7 @@ namespace Client.Forms
 {
     public partial class fBaudaten: fNormetorBase
     {
-        private void InitializeComponentPart2()
+        private void InitializeBrandschutzAntragsteller()
         {
             this.ueg6.Dock = System.Windows.Forms.DockStyle.Fill;
             this.ueg6.Expanded = false;

@@ -770,10 +770,10 @@ namespace Client.Forms
             this.ueg6.Appearance = appearance10;
             this.tlpMain.SetColumnSpan(this.ueg6, 5);
             this.ueg6.Controls.Add(this.ueg6panel);
-            this.InitializeComponentPart2();
-            this.InitializeComponentPart3();
-            this.InitializeComponentPart4();
-            this.InitializeComponentPart5();
+            this.InitializeBrandschutzAntragsteller();
+            this.InitializeVorhabenGrundstueckVerfasser();
+            this.InitializeStandsicherheit();
+            this.EndInitializeComponent();
         }
 
         #endregion

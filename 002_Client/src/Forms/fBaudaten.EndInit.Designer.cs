@@ -2,7 +2,7 @@ namespace Client.Forms
 {
     public partial class fBaudaten : fNormetorBase
     {
-        private void InitializeComponentPart5()
+        private void EndInitializeComponent()
         {
             Infragistics.Win.Appearance appearance13 = new Infragistics.Win.Appearance();
             Infragistics.Win.Appearance appearance14 = new Infragistics.Win.Appearance();

@@ -2,7 +2,7 @@ namespace Client.Forms
 {
     partial class fBaudaten
     {
-        private void InitializeComponentPart3()
+        private void InitializeVorhabenGrundstueckVerfasser()
         {
             Infragistics.Win.Appearance appearanceVertreterStrasse = new Infragistics.Win.Appearance();
             Infragistics.Win.Appearance appearanceVertreterName = new Infragistics.Win.Appearance();

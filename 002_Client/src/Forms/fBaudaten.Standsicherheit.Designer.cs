@@ -1,12 +1,8 @@
 using System;
 using System.Collections.Generic;
-using System.Data.SQLite;
 using Infragistics.Win;
-using Infragistics.Win.UltraWinToolbars;
-using Dapper;
 using Infragistics.Win.UltraWinEditors;
 using System.Drawing;
-using System.IO.Pipes;
 using System.Windows.Forms;
 
 namespace Client.Forms
@@ -23,7 +19,7 @@ namespace Client.Forms
         /// Lays out the plan author, proof creator and inspector fields; collapsed group panels
         /// start hidden at -10000,-10000.
         /// </summary>
-        private void InitializeComponentPart4()
+        private void InitializeStandsicherheit()
         {
             Infragistics.Win.Appearance appearance78 = new Infragistics.Win.Appearance();
             Infragistics.Win.Appearance appearance79 = new Infragistics.Win.Appearance();
