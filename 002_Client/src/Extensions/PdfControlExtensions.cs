@@ -32,12 +32,12 @@ namespace Client.Extensions {
             // Page width and height are in points, the same unit MmToPdfDisplayPixels returns, so
             // they can be mixed directly.
             core.Pages[page].GetDimension(out var pwidth, out var pheight);
-            var silhouette = core.AddImageFromFile(filePath, 0, 0);
+            var image = core.AddImageFromFile(filePath, 0, 0);
 
             // Example: a 400x200 px image in a 50x30 mm box gives an aspect ratio of 2, a width of
             // min(50, 60) = 50 mm and a height of min(30, 25) = 25 mm, leaving 5 mm of spare
             // height.
-            var aspectRatio = (double)silhouette.Width / silhouette.Height;
+            var aspectRatio = (double)image.Width / image.Height;
             var actualWidth = Math.Min(widthMm, heightMm * aspectRatio);
             var actualHeight = Math.Min(heightMm, actualWidth / aspectRatio);
 
@@ -66,7 +66,7 @@ namespace Client.Extensions {
             cs = aux.MathHelper.Matrix_Translate(ref cs, x, y);
 
             content.ConcatCS(ref cs);
-            content.PlaceImage(silhouette);
+            content.PlaceImage(image);
             // Detach hands the built content over to the page. The placement matrix is applied
             // once, here.
             core.Pages[page].PlaceContent(content.Detach(), 0);

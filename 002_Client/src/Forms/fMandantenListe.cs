@@ -42,7 +42,7 @@ namespace Client.Forms
 
 			_db = db;
 			_selectMandant = selectMandant;
-			Inititalize();
+			Initialize();
 
 			InitializeMandantenGrid();
 
@@ -223,7 +223,7 @@ namespace Client.Forms
 		/// <summary>
 		/// Shows only the buttons and title that fit the current mode.
 		/// </summary>
-		private void Inititalize()
+		private void Initialize()
 		{
 			if (_selectMandant)
 			{
