@@ -25,14 +25,14 @@ namespace Client.Helper {
         private readonly int _eDocumentTextEditorStopped;
         private readonly int _eDocumentTextEditorSelChanged;
 
-        private bool _isactive;
+        private bool _isActive;
         /// <inheritdoc />
         public bool IsActive {
-            get => _isactive;
+            get => _isActive;
             set {
-                if (value == _isactive) return;
-                _isactive = value;
-                SetActive(_isactive);
+                if (value == _isActive) return;
+                _isActive = value;
+                SetActive(_isActive);
             }
         }
 
@@ -60,12 +60,12 @@ namespace Client.Helper {
             }
         }
 
-        private void SetActive(bool isactive) {
-            _pdfControl.EnableEventListening2(_eDocumentTextEditorStarted, isactive);
-            _pdfControl.EnableEventListening2(_eDocumentTextEditorStopped, isactive);
-            _pdfControl.EnableEventListening2(_eDocumentTextEditorSelChanged, isactive);
+        private void SetActive(bool isActive) {
+            _pdfControl.EnableEventListening2(_eDocumentTextEditorStarted, isActive);
+            _pdfControl.EnableEventListening2(_eDocumentTextEditorStopped, isActive);
+            _pdfControl.EnableEventListening2(_eDocumentTextEditorSelChanged, isActive);
 
-            if (!isactive) {
+            if (!isActive) {
                 // Deactivating closes an open suggestion list at once.
                 KillList();
             }
@@ -328,7 +328,7 @@ namespace Client.Helper {
                 // Editor events are switched off only if the autofiller is still active; the edit
                 // object and the event handler are released in any case.
                 DeregisterEditObj();
-                if (_isactive) {
+                if (_isActive) {
                     this.SetActive(false);
                 }
 
